@@ -477,7 +477,7 @@ Public Class AtlSolnZatm
     Private Sub RestoreExePath()
         Dim ExeFullName As String = Application.ExecutablePath
         Dim PosSInstrRev As Int16
-        PosSInstrRev = CShort(InStrRev(ExeFullName, "\"))
+        PosSInstrRev = CShort(InStrRev(ExeFullName, IO.Path.DirectorySeparatorChar))
         ExeFullName = Mid(ExeFullName, 1, PosSInstrRev)
         System.Environment.CurrentDirectory = ExeFullName
     End Sub

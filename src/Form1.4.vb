@@ -209,6 +209,11 @@ Partial Public Class Form1
         glKoefXY = 360 / PictureBox1.Width
     End Sub
 
+    Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
+        ' Closing the main form ends Application.Run and so the program.
+        Me.Close()
+    End Sub
+
     Private Sub ProcessEmboss_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProcessEmboss.Click
         ' bmap receives the output while bm, a separate copy, is read, so every pixel is computed
         ' from unmodified neighbours.

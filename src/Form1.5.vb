@@ -149,6 +149,78 @@ Partial Public Class Form1
 	End Sub
 	
 	
+	' Цвета линий планет SUN..NDE.
+	Dim glColorPL() As Color = {Color.DarkOrange, Color.SlateGray, Color.Green, Color.DeepPink, Color.Red, Color.Blue, Color.SaddleBrown, Color.DarkCyan, Color.Purple, Color.DarkRed, Color.Olive}
+	
+	' Карта: линии карт и планет, выбранных Nach_Kon_NomerVyvKarty и FunVyvoditTekPL, города, столицы,
+	' страны. Градусы в пиксели - как в mnuPereezd: x = масштаб*(180 + долгота)/glKoefXY,
+	' y = масштаб*(90 - широта)/glKoefXY.
+	Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
+		Dim Masst As Double = CDbl(MashtRis.Value) / 100.0#
+		Dim NomVyvKart, NomPl As Short
+		Dim i As Integer
+		Dim Tochki(SwEphCalc.glKPnAs + 1) As PointF
+		Dim ShriftPL As New Font("Arial", 8)
+		Dim Zanyato As New List(Of RectangleF)
+		Dim Niz As Single = 180 * Masst / glKoefXY
+		If SwEphCalc.glPntX(1) - SwEphCalc.glPntX(0) > 0 AndAlso (chk1Karta.Checked OrElse chk2Karta.Checked) Then
+			Nach_Kon_NomerVyvKarty()
+			For NomVyvKart = glKonNVK To glNachNVK Step -1
+				' Толщина: по картам (glPrivTolshLK = 1) или по числу выводимых карт (0).
+				Dim Tolsh As Decimal = NastrParam.nudTolshOb.Value
+				If (glPrivTolshLK = 1 AndAlso NomVyvKart = 0) OrElse (glPrivTolshLK = 0 AndAlso glKonNVK <> glNachNVK) Then Tolsh = NastrParam.nudTolshUv.Value
+				For NomPl = 0 To SwEphCalc.glKolRPlT
+					If FunVyvoditTekPL(NomVyvKart, NomPl) Then
+						Dim Cvet As Color = glColorPL(NomPl)
+						If NomVyvKart = 0 AndAlso NastrParam.pcbColor2K.BackColor.ToArgb <> Control.DefaultBackColor.ToArgb Then Cvet = NastrParam.pcbColor2K.BackColor
+						Dim Pero As New Pen(Cvet, Tolsh)
+						Dim Kist As New SolidBrush(If(glBWsimvPlanet = 1, Color.Black, Cvet))
+						Dim XMC As Single = (180 + SwEphCalc.glMC_IC(0, NomPl, NomVyvKart)) * Masst / glKoefXY
+						Dim XIC As Single = (180 + SwEphCalc.glMC_IC(1, NomPl, NomVyvKart)) * Masst / glKoefXY
+						e.Graphics.DrawLine(Pero, XMC, 0, XMC, Niz)
+						e.Graphics.DrawLine(Pero, XIC, 0, XIC, Niz)
+						e.Graphics.DrawString(SwEphCalc.glStrNaPL(NomPl), ShriftPL, Kist, XMC + 1, 2 + 12 * NomVyvKart)
+						e.Graphics.DrawString(SwEphCalc.glStrNaPL(NomPl), ShriftPL, Kist, XIC + 1, Niz - 14 - 12 * NomVyvKart)
+						' Кривая восхода-заката; последняя точка соединяется с нулевой на +180.
+						For i = 0 To SwEphCalc.glKPnAs
+							Tochki(i) = New PointF((180 + SwEphCalc.glPntX(i)) * Masst / glKoefXY, (90 - SwEphCalc.glPntAsc(i, NomPl, NomVyvKart)) * Masst / glKoefXY)
+						Next
+						Tochki(i) = New PointF(360 * Masst / glKoefXY, Tochki(0).Y)
+						e.Graphics.DrawLines(Pero, Tochki)
+					End If
+				Next NomPl
+			Next NomVyvKart
+		End If
+		
+		' Города и столицы; номер строки world_t.txt - в младших шести цифрах ключа NaselG.
+		For i = 0 To glKolNP
+			Dim NomG As Integer = -NaselG(i) Mod 1000000
+			Dim Stolica As Boolean = KoorShDol(2, NomG) = 1
+			If Int(-NaselG(i) / 1000000) >= glGT_Naselen AndAlso If(Stolica, ChBStolitcy.Checked, ChBGoroda.Checked) Then
+				Dim X As Single = (180 + KoorShDol(1, NomG) / 100) * Masst / glKoefXY
+				Dim Y As Single = (90 - KoorShDol(0, NomG) / 100) * Masst / glKoefXY
+				e.Graphics.FillRectangle(If(Stolica, Brushes.Red, Brushes.Black), X - 2, Y - 2, 4, 4)
+				Nadpis(e.Graphics, NazvG(glRus0_Eng1, NomG), X + 3, Y - 6, Zanyato)
+			End If
+		Next
+		If ChBPokazStrany.Checked Then
+			For i = 0 To glKolSO
+				Dim X As Single = (180 + (CInt(gKoSO(1, i)) + gKoSO(3, i)) / 200) * Masst / glKoefXY
+				Dim Y As Single = (90 - (CInt(gKoSO(0, i)) + gKoSO(2, i)) / 200) * Masst / glKoefXY
+				Nadpis(e.Graphics, gNazSO(glRus0_Eng1, i), X, Y, Zanyato)
+			Next
+		End If
+	End Sub
+	
+	' Надпись на карте; с "Контролем" (ChBKontrolN) надпись, задевающая уже выведенную, пропускается.
+	Private Sub Nadpis(ByVal g As Graphics, ByVal Tekst As String, ByVal X As Single, ByVal Y As Single, ByVal Zanyato As List(Of RectangleF))
+		Dim Shrift As New Font("Arial", 8)
+		Dim Ramka As New RectangleF(New PointF(X, Y), g.MeasureString(Tekst, Shrift))
+		If ChBKontrolN.Checked AndAlso Zanyato.Exists(Function(r) r.IntersectsWith(Ramka)) Then Exit Sub
+		Zanyato.Add(Ramka)
+		g.DrawString(Tekst, Shrift, Brushes.Black, X, Y)
+	End Sub
+	
 	Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
 		Dim Dolg, Shir As Double
 		Dim XRisPlus, YRisPlus As Integer

@@ -41,6 +41,16 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Degrees.minutes text to decimal degrees: "55.45" (55°45') gives 55.75, "-33.30" gives -33.5.
+    ''' </summary>
+    Public Shared Function StrGrMinToValDesGrad(ByVal sGrMin As String) As Double
+        Dim GrMin As Double = Math.Abs(Val(sGrMin))
+        Dim Grad As Double = Fix(GrMin)
+        StrGrMinToValDesGrad = Grad + (GrMin - Grad) * 100 / 60
+        If Val(sGrMin) < 0 Then StrGrMinToValDesGrad = -StrGrMinToValDesGrad
+    End Function
+
     Private Sub cmbSistKoor_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbSistKoor.SelectedIndexChanged
 
         SwEphCalc.glEcl1_Equ0 = cmbSistKoor.SelectedIndex
@@ -97,6 +107,22 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ChBStolitcy_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChBStolitcy.CheckedChanged
+        Refresh()
+
+    End Sub
+
+    Private Sub ChBPokazStrany_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChBPokazStrany.CheckedChanged
+        Refresh()
+
+    End Sub
+
+    Private Sub CheckBoxEng_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxEng.CheckedChanged
+        ' Column of the city and country names: 0 Russian, 1 English.
+        If CheckBoxEng.Checked Then
+            glRus0_Eng1 = 1
+        Else
+            glRus0_Eng1 = 0
+        End If
         Refresh()
 
     End Sub

@@ -261,6 +261,16 @@ Partial Public Class Form1
         mnuPLACE2.Text = "Место2: " & glShDolg2Str
     End Sub
 
+    Private Sub Parametry_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Parametry.Click
+        NastrParam.ShowDialog()
+        ' Сохранить and Закрыть ask for the charts to be recomputed with the new settings.
+        If glTrebPereshet Then
+            glTrebPereshet = False
+            RaschDatTim_1_2()
+            Refresh()
+        End If
+    End Sub
+
     Private Sub mnuAtlasPutejSolnZatm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAtlasPutejSolnZatm.Click
         AtlSolnZatm.ShowDialog()
     End Sub
