@@ -139,9 +139,9 @@ Public Module AstroKart
                         Else
                             'Текущая MC или IC не в пределах 180 ... 180 (по Грин. мер.школе)
                             'x (см) на текущей линии на ргарфике
-                            ArgX = glPntX(0) - DxVert
+                            ArgX = glPntX(glKPnAs)
                             ' Past the last grid point the step wraps from the last point to
-                            ' point 0, with ArgX placed one step before point 0.
+                            ' point 0, which stands again at +180.
                             Yt0 = glPntAsc(glKPnAs, n1, NumVyK)
                             Yf0 = glPntAsc(0, n1, NumVyK)
                         End If
@@ -289,7 +289,7 @@ Public Module AstroKart
                         Else
                             'Текущая MC или IC не в пределах 180 ... 180 (по Грин. мер.школе)
                             'x (см) на текущей линии на ргарфике
-                            ArgX = glPntX(0) - DxVert
+                            ArgX = glPntX(glKPnAs)
                             Yt0 = glPntAsc(glKPnAs, n1, NVK0)
                             Yf0 = glPntAsc(0, n1, NVK0)
                         End If

@@ -102,7 +102,7 @@ Partial Public Class Form1
 							PntX_Asc1 = SwEphCalc.glPntAsc(i - 1, NomPl, NomVyvKart)
 							PntX_Asc2 = SwEphCalc.glPntAsc(i, NomPl, NomVyvKart)
 						Else
-							TekDl = SwEphCalc.glPntX(0) - RastT
+							TekDl = SwEphCalc.glPntX(SwEphCalc.glKPnAs)
 							PntX_Asc1 = SwEphCalc.glPntAsc(SwEphCalc.glKPnAs, NomPl, NomVyvKart)
 							PntX_Asc2 = SwEphCalc.glPntAsc(0, NomPl, NomVyvKart)
 						End If

@@ -332,7 +332,7 @@ Public Class PoGorodam
                         shirasP1 = glPntAsc(Start - 1, NomerLin, NumVyK)
                         minshirasP1P0 = glPntAsc(Start, NomerLin, NumVyK)
                     Else
-                        shirasP0 = glPntX(0) - RazlX
+                        shirasP0 = glPntX(glKPnAs)
                         shirasP1 = glPntAsc(glKPnAs, NomerLin, NumVyK)
                         minshirasP1P0 = glPntAsc(0, NomerLin, NumVyK)
                     End If
