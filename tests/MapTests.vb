@@ -48,9 +48,9 @@ Public Class MapTests
     Public Sub J9_MapLayersFollowTheirCheckBoxes()
         Dim Forma = NovayaForma()
         Forma.chk1Karta.Checked = False
-        Dim NewYork = Tochka(Forma, 40.71, -74.01), Moskva = Tochka(Forma, 55.75, 37.62), Sochi = Tochka(Forma, 43.59, 39.72)
+        Dim LosAnzheles = Tochka(Forma, 34.05, -118.24), Moskva = Tochka(Forma, 55.75, 37.62), Sochi = Tochka(Forma, 43.59, 39.72)
         Dim Bmp = Risunok(Forma)
-        Assert.Equal(Color.Black.ToArgb, Cvet(Bmp, NewYork))
+        Assert.Equal(Color.Black.ToArgb, Cvet(Bmp, LosAnzheles))
         Assert.Equal(Color.White.ToArgb, Cvet(Bmp, Sochi))
         Dim SKontrolem As Integer = ChernyhTochek(Bmp)
         Forma.ChBKontrolN.Checked = False
@@ -60,15 +60,15 @@ Public Class MapTests
 
         Forma.GorGTNasel.Value = 400000
         Assert.Equal(Color.Black.ToArgb, Cvet(Risunok(Forma), Sochi))
-        Forma.GorGTNasel.Value = 9000000
+        Forma.GorGTNasel.Value = 4000000
         Bmp = Risunok(Forma)
-        Assert.Equal(Color.White.ToArgb, Cvet(Bmp, NewYork))
+        Assert.Equal(Color.White.ToArgb, Cvet(Bmp, LosAnzheles))
         Assert.Equal(Color.Red.ToArgb, Cvet(Bmp, Moskva))
         Forma.GorGTNasel.Value = 1000000
         Forma.ChBGoroda.Checked = False
         Forma.ChBStolitcy.Checked = False
         Bmp = Risunok(Forma)
-        Assert.Equal(Color.White.ToArgb, Cvet(Bmp, NewYork))
+        Assert.Equal(Color.White.ToArgb, Cvet(Bmp, LosAnzheles))
         Assert.Equal(Color.White.ToArgb, Cvet(Bmp, Moskva))
         Assert.Equal(0, ChernyhTochek(Bmp))
 

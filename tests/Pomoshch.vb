@@ -15,6 +15,7 @@ Public Module Pomoshch
         Form1.glSmeshenVkl = False
         Form1.glClickBtnHoros = False
         Form1.glIn1AKGL2Per = 1
+        Form1.glChk2Kar = False
         Dim Forma As New Form1()
         Forma.Show()
         Application.DoEvents()
