@@ -200,21 +200,20 @@ Partial Public Class Form1
 				Dim X As Single = (180 + KoorShDol(1, NomG) / 100) * Masst / glKoefXY
 				Dim Y As Single = (90 - KoorShDol(0, NomG) / 100) * Masst / glKoefXY
 				e.Graphics.FillRectangle(If(Stolica, Brushes.Red, Brushes.Black), X - 2, Y - 2, 4, 4)
-				Nadpis(e.Graphics, NazvG(glRus0_Eng1, NomG), X + 3, Y - 6, Zanyato)
+				Nadpis(e.Graphics, ShriftPL, NazvG(glRus0_Eng1, NomG), X + 3, Y - 6, Zanyato)
 			End If
 		Next
 		If ChBPokazStrany.Checked Then
 			For i = 0 To glKolSO
 				Dim X As Single = (180 + (CInt(gKoSO(1, i)) + gKoSO(3, i)) / 200) * Masst / glKoefXY
 				Dim Y As Single = (90 - (CInt(gKoSO(0, i)) + gKoSO(2, i)) / 200) * Masst / glKoefXY
-				Nadpis(e.Graphics, gNazSO(glRus0_Eng1, i), X, Y, Zanyato)
+				Nadpis(e.Graphics, ShriftPL, gNazSO(glRus0_Eng1, i), X, Y, Zanyato)
 			Next
 		End If
 	End Sub
 	
 	' Надпись на карте; с "Контролем" (ChBKontrolN) надпись, задевающая уже выведенную, пропускается.
-	Private Sub Nadpis(ByVal g As Graphics, ByVal Tekst As String, ByVal X As Single, ByVal Y As Single, ByVal Zanyato As List(Of RectangleF))
-		Dim Shrift As New Font("Arial", 8)
+	Private Sub Nadpis(ByVal g As Graphics, ByVal Shrift As Font, ByVal Tekst As String, ByVal X As Single, ByVal Y As Single, ByVal Zanyato As List(Of RectangleF))
 		Dim Ramka As New RectangleF(New PointF(X, Y), g.MeasureString(Tekst, Shrift))
 		If ChBKontrolN.Checked AndAlso Zanyato.Exists(Function(r) r.IntersectsWith(Ramka)) Then Exit Sub
 		Zanyato.Add(Ramka)
