@@ -57,17 +57,17 @@ Public Class AtlSolnZatm
 
         NoPutiExe = System.Windows.Forms.Application.ExecutablePath
         OpenFileDialog1.Filter = "Images|*.GIF;*.TIF;*.JPG;*.BMP;*.EMF;*.PNG"
-        ' Mid keeps everything up to and including the last backslash, giving the exe folder.
-        lNachPos = CShort(InStrRev(NoPutiExe, "\"))
+        ' Mid keeps everything up to and including the last separator, giving the exe folder.
+        lNachPos = CShort(InStrRev(NoPutiExe, IO.Path.DirectorySeparatorChar))
         STR2 = Mid(NoPutiExe, 1, lNachPos)
-        STR2 = STR2 & "PutiZatm" & "\"
+        STR2 = STR2 & "PutiZatm" & IO.Path.DirectorySeparatorChar
         OpenFileDialog1.InitialDirectory = STR2
         OpenFileDialog1.ShowDialog()
         If OpenFileDialog1.FileName = "" Then
             Exit Sub
         End If
 
-        PictureBox1.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+        PictureBox1.Image = New Bitmap(System.Drawing.Image.FromFile(OpenFileDialog1.FileName))
         ' Keeps the image aspect ratio at the current box height.
         PictureBox1.Width = CInt(PictureBox1.Height * PictureBox1.Image.Width / PictureBox1.Image.Height)
         ' After opening, the factor is based on the box width rather than the image width.

@@ -182,6 +182,8 @@ Partial Public Class Form1
         RaschDatTim_1_2()
 
         SwEphCalc.WindowState = 1 '1 - state Min  '2 - Max
+        ' The form's auto-scaling has stretched the picture box since MashtRis sized it.
+        NewPictWHLT()
 
     End Sub
 
@@ -201,7 +203,7 @@ Partial Public Class Form1
         ' Height and width are set explicitly below because ValueChanged does not fire when the
         ' value is already 100.
         MashtRis.Value = 100
-        PictureBox1.Image = Image.FromFile(OpenFileDialog1.FileName)
+        PictureBox1.Image = New Bitmap(Image.FromFile(OpenFileDialog1.FileName))
 
         PictureBox1.Height = PictureBox1.Image.Height
         PictureBox1.Width = PictureBox1.Image.Width.ToString

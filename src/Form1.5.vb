@@ -212,6 +212,13 @@ Partial Public Class Form1
 		End If
 	End Sub
 	
+	' Refresh() после изменений перерисовывает и карту: PictureBox1 лежит в Panel1, а Mono обновляет
+	' только прямые дочерние элементы формы.
+	Public Overrides Sub Refresh()
+		MyBase.Refresh()
+		PictureBox1.Refresh()
+	End Sub
+	
 	' Надпись на карте; с "Контролем" (ChBKontrolN) надпись, задевающая уже выведенную, пропускается.
 	Private Sub Nadpis(ByVal g As Graphics, ByVal Shrift As Font, ByVal Tekst As String, ByVal X As Single, ByVal Y As Single, ByVal Zanyato As List(Of RectangleF))
 		Dim Ramka As New RectangleF(New PointF(X, Y), g.MeasureString(Tekst, Shrift))

@@ -30,6 +30,15 @@ Public Class MapTests
     <Fact>
     Public Sub J1_MapShowsTheLinesAndTheCities()
         Dim Forma = NovayaForma()
+        Dim Masst As Decimal = Forma.MashtRis.Value / 100
+        Assert.Equal(New Size(CInt(Forma.PictureBox1.Image.Width * Masst), CInt(Forma.PictureBox1.Image.Height * Masst)), Forma.PictureBox1.Size)
+        ' A change of the charts repaints the map on screen.
+        Dim Perekrasok As Integer
+        AddHandler Forma.PictureBox1.Paint, Sub() Perekrasok += 1
+        Forma.chk2Karta.Checked = True
+        Application.DoEvents()
+        Assert.True(Perekrasok > 0)
+        Forma.chk2Karta.Checked = False
         Dim Bmp = Risunok(Forma)
         Dim MC = Tochka(Forma, 0, SwEphCalc.glMC_IC(0, 4, 1))
         Assert.Equal(Color.Red.ToArgb, Cvet(Bmp, MC))

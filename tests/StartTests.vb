@@ -19,6 +19,7 @@ Public Class StartTests
         Dim Forma = NovayaForma()
         Dim Kartinka As String = Path.GetTempFileName() & ".png"
         Using Bmp As New Bitmap(720, 360)
+            Graphics.FromImage(Bmp).Clear(Color.Blue)
             Bmp.Save(Kartinka, Imaging.ImageFormat.Png)
         End Using
         Forma.OpenFileDialog1.FileName = Kartinka
@@ -31,6 +32,13 @@ Public Class StartTests
         SModalnymi(Sub() Forma.MenuImageSave.PerformClick())
         Dim Bajty() As Byte = File.ReadAllBytes(Jpeg)
         Assert.Equal(New Byte() {&HFF, &HD8}, Bajty.Take(2).ToArray())
+        ' The saved JPEG opens and is drawn under the lines.
+        Forma.OpenFileDialog1.FileName = Jpeg
+        SModalnymi(Sub() Forma.FileOpen.PerformClick())
+        Application.DoEvents()
+        Dim Narisovano As New Bitmap(1, 1)
+        Graphics.FromImage(Narisovano).CopyFromScreen(Forma.PictureBox1.PointToScreen(New Point(360, 300)), Point.Empty, New Size(1, 1))
+        Assert.True(Narisovano.GetPixel(0, 0).B > 200 AndAlso Narisovano.GetPixel(0, 0).R < 50)
 
         Forma.mnuExit.PerformClick()
         Assert.True(Forma.IsDisposed)
