@@ -17,11 +17,10 @@ Public Module AstroKart
         If ZnOt_180Do180 < -180 OrElse ZnOt_180Do180 > 180 Then MsgBox("MC or IC out of range -180 ... +180")
     End Function
     ''' <summary>
-    ''' ByRef: the caller's x is made positive, and it is raised by one degree when the minutes
-    ''' round up to 60. For 12.9999 the minutes round to 60, so the result is "13N00". For -33.5
-    ''' the result is "33S30".
+    ''' The degrees are raised by one when the minutes round up to 60. For 12.9999 the minutes
+    ''' round to 60, so the result is "13N00". For -33.5 the result is "33S30".
     ''' </summary>
-    Public Function ShirToGrMin(ByRef x As Double) As String
+    Public Function ShirToGrMin(ByVal x As Double) As String
         'Вход: x - широта в градусах.
         'Выход: строка вида "ГГNММ", где ГГ - градусы, N - полушарие (N, S),
         '       ММ - минуты, с ведущими нулями.
@@ -45,9 +44,9 @@ Public Module AstroKart
     End Function
     ''' <summary>
     ''' Same rules as ShirToGrMin, with a three-digit degree field. For example, -73.25 gives
-    ''' "073W15" and leaves 73.25 in the caller's variable.
+    ''' "073W15".
     ''' </summary>
-    Public Function DolgToGrMin(ByRef x As Double) As String
+    Public Function DolgToGrMin(ByVal x As Double) As String
         Dim StrNMin As String
         Dim d60 As Double, NGr As Double
         Dim zn_EW As String

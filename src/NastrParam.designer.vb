@@ -483,6 +483,7 @@ Partial Class NastrParam
         '
         'rdbInterp1
         '
+        Me.rdbInterp1.Checked = True
         Me.rdbInterp1.Location = New System.Drawing.Point(40, 22)
         Me.rdbInterp1.Name = "rdbInterp1"
         Me.rdbInterp1.Size = New System.Drawing.Size(248, 16)

@@ -12,9 +12,15 @@ Public Class InterpTests
         Assert.Contains("Марс на MC: энергия, борьба и риск", Soobsh(0))
         Assert.DoesNotContain("Марс на IC", Soobsh(0))
 
+        ' No AstroGeo.ini yet: "интерпретацию карты переезда" and Закрыть switch the mode.
         File.Delete("Pereezd.txt")
-        Form1.glIn1AKGL2Per = 2
-        Vyzvat(Forma.PictureBox1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+        Dim Nastr = Pole(Of NastrParam)(Forma, "NastrParam")
+        SModalnymi(Sub() Forma.Parametry.PerformClick(),
+                   Sub(Dialog)
+                       Nastr.rdbInterp2.Checked = True
+                       Nastr.BtnClose.PerformClick()
+                   End Sub)
+        Assert.Empty(SModalnymi(Sub() Vyzvat(Forma.PictureBox1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))))
         Assert.Contains("широта=10°00'", File.ReadAllText("Pereezd.txt"))
         Forma.Close()
     End Sub

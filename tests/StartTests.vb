@@ -90,14 +90,16 @@ Public Class StartTests
             Assert.Equal(5D, Nastr2.nudOrbLinij.Value)
             Assert.Equal(2, Form1.glIn1AKGL2Per)
 
-            ' Место2 shows the second place in the menu.
+            ' Место2 shows the second place in the menu; formatting keeps its signs.
             SModalnymi(Sub() Novaya.mnuPLACE2.PerformClick(),
                        Sub(Dialog)
-                           Nastr2.glShir2geolat.Text = "48.51"
-                           Nastr2.glDolg2geolon.Text = "2,21"
+                           Nastr2.glShir2geolat.Text = "-34.37"
+                           Nastr2.glDolg2geolon.Text = "-58,23"
                            Nastr2.BtnClose.PerformClick()
                        End Sub)
-            Assert.Equal("Место2: 48N51 002E21", Novaya.mnuPLACE2.Text)
+            Assert.Equal("Место2: 34S37 058W23", Novaya.mnuPLACE2.Text)
+            Assert.Equal(-(34 + 37 / 60), Form1.glShir2lat, 6)
+            Assert.Equal(-(58 + 23 / 60), Form1.glDolg2lon, 6)
             Novaya.Close()
         Finally
             IO.File.Delete(Form1.sAstroGeoINIFile.Replace("\", "/"))
