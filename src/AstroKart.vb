@@ -153,7 +153,7 @@ Public Module AstroKart
                         ' recorded.
                         If ShirOt <= YPer And YPer <= ShirDo Then
                             ' glKolPeres is not reset here, so successive calls append to the
-                            ' same list. Records written here start at slot 1.
+                            ' same list. Callers set it to -1, so the first record is slot 0.
                             glKolPeres = glKolPeres + 1
                             ' When the key array is full it grows to glKolPeres + 11 slots.
                             ' glPeresLin is only written, never resized, so its second
@@ -182,7 +182,7 @@ Public Module AstroKart
                 End If
             Next
             ' The MC/IC search above overwrote Yt0, so it is reset to the first grid point of
-            ' line n1.
+            ' line n1, as it is again for each partner below.
             Yt0 = glPntAsc(0, n1, NumVyK)
             ' Starting at n1 + 1 visits each unordered pair of lines once.
             For n0 = n1 + 1 To glKolRPlT 'вспом.цикл по всем Звездам, имеющим график
@@ -190,6 +190,7 @@ Public Module AstroKart
                 xf(0, 1) = Math.Min(glMC_IC(0, n0, NumVyK), glMC_IC(1, n0, NumVyK))
                 xf(1, 1) = Math.Max(glMC_IC(0, n0, NumVyK), glMC_IC(1, n0, NumVyK))
                 '--------------------------------------------------------------------------------
+                Yt0 = glPntAsc(0, n1, NumVyK)
                 Yt1 = glPntAsc(0, n0, NumVyK)
                 For Nst = 1 To glKPnAs
                     Yf0 = glPntAsc(Nst, n1, NumVyK)
@@ -330,6 +331,7 @@ Public Module AstroKart
                 xf(0, 1) = Math.Min(glMC_IC(0, n0, NVK1), glMC_IC(1, n0, NVK1))
                 xf(1, 1) = Math.Max(glMC_IC(0, n0, NVK1), glMC_IC(1, n0, NVK1))
                 '--------------------------------------------------------------------------------
+                Yt0 = glPntAsc(0, n1, NVK0)
                 Yt1 = glPntAsc(0, n0, NVK1)
                 For Nst = 1 To glKPnAs
                     Yf0 = glPntAsc(Nst, n1, NVK0)

@@ -62,7 +62,7 @@ Public Class AtlSolnZatm
         STR2 = Mid(NoPutiExe, 1, lNachPos)
         STR2 = STR2 & "PutiZatm" & IO.Path.DirectorySeparatorChar
         OpenFileDialog1.InitialDirectory = STR2
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog1.FileName = "" Then
             Exit Sub
         End If
@@ -70,8 +70,8 @@ Public Class AtlSolnZatm
         PictureBox1.Image = New Bitmap(System.Drawing.Image.FromFile(OpenFileDialog1.FileName))
         ' Keeps the image aspect ratio at the current box height.
         PictureBox1.Width = CInt(PictureBox1.Height * PictureBox1.Image.Width / PictureBox1.Image.Height)
-        ' After opening, the factor is based on the box width rather than the image width.
-        glKoefXY = 360 / PictureBox1.Width
+        ' The mouse handlers divide by the zoom, so the box width is taken back to 100 %.
+        glKoefXY = 360 * CDbl(MashtRis.Value) / 100 / PictureBox1.Width
 
     End Sub
 
@@ -425,7 +425,7 @@ Public Class AtlSolnZatm
 
     Private Sub MenuImageSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuImageSave.Click
         SaveFileDialog1.Filter = "Images|*.JPG"
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If SaveFileDialog1.FileName = "" Then Exit Sub
         ' Always writes JPEG, whatever extension was typed.
         PictureBox1.Image.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)

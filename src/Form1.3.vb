@@ -185,7 +185,7 @@ Partial Public Class Form1
         '
         Me.FileMenu.Index = 0
         Me.FileMenu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FileOpen, Me.MenuImageSave, Me.MenuItem4, Me.mnuExit})
-        Me.FileMenu.Shortcut = System.Windows.Forms.Shortcut.Del
+        Me.FileMenu.Shortcut = System.Windows.Forms.Shortcut.None
         Me.FileMenu.Text = "Файл"
         '
         'FileOpen

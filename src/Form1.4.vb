@@ -195,7 +195,7 @@ Partial Public Class Form1
 
         OpenFileDialog1.Filter = "Images|*.GIF;*.TIF;*.JPG;*.BMP;*.EMF;*.PNG"
         OpenFileDialog1.InitialDirectory = sAppPath
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If OpenFileDialog1.FileName = "" Then
             Exit Sub
@@ -492,11 +492,16 @@ Partial Public Class Form1
         Klass = False
 
         ' PictureBox1.Location goes negative when the auto-scrolling panel is scrolled, so
-        ' subtracting it adds the scroll offset. The Popr_X and Popr_Y corrections must be whole
-        ' numbers, or CInt throws.
-        x_polu = (((MousePosition.X - DesktopLocation.X) - Panel1.Location.X) - PictureBox1.Location.X) + CInt(NastrParam.Popr_X.Text)
+        ' subtracting it adds the scroll offset. Popr_X and Popr_Y corrections that are not whole
+        ' numbers are reported, as in MouseMove, and the click is skipped.
+        Try
+            x_polu = (((MousePosition.X - DesktopLocation.X) - Panel1.Location.X) - PictureBox1.Location.X) + CInt(NastrParam.Popr_X.Text)
 
-        y_polu = (((MousePosition.Y - DesktopLocation.Y) - Panel1.Location.Y) - PictureBox1.Location.Y) + CInt(NastrParam.Popr_Y.Text)
+            y_polu = (((MousePosition.Y - DesktopLocation.Y) - Panel1.Location.Y) - PictureBox1.Location.Y) + CInt(NastrParam.Popr_Y.Text)
+        Catch AnyException As System.Exception
+            MsgBox("Exception  Koor ### " & vbNewLine & AnyException.Message)
+            Exit Sub
+        End Try
 
         Dim pointDW As New Point
         pointDW.X = x_polu
@@ -512,8 +517,11 @@ Partial Public Class Form1
             Pen = New Pen(Color.Red, 1)
             ' CreateGraphics drawing is not retained, so the next repaint of the picture box
             ' erases the mark.
-            PictureBox1.CreateGraphics.DrawLine(Pen, x_polu - 1, y_polu, x_polu + 1, y_polu)
-            PictureBox1.CreateGraphics.DrawLine(Pen, x_polu, y_polu - 1, x_polu, y_polu + 1)
+            Using G As Graphics = PictureBox1.CreateGraphics
+                G.DrawLine(Pen, x_polu - 1, y_polu, x_polu + 1, y_polu)
+                G.DrawLine(Pen, x_polu, y_polu - 1, x_polu, y_polu + 1)
+            End Using
+            Pen.Dispose()
 
         End If
     End Sub

@@ -22,7 +22,7 @@ Partial Public Class Form1
 		Dim MinMax As Short
 		Dim KoorMC_IC As Double
 		Dim iNach, iKon As Short
-		Dim NomVyvKart, NomPl, i, iVG, KolIter, IterX As Short
+		Dim NomVyvKart, NomPl, i, j, iVG, KolIter, IterX As Short
 		Dim TochkaShDl, PntPntX As PointF
 		Dim V1, V2 As PointF
 		Dim PntX_Asc1, PntX_Asc2 As Double
@@ -64,9 +64,9 @@ Partial Public Class Form1
 			For NomPl = 0 To SwEphCalc.glKolRPlT
 				If FunVyvoditTekPL(NomVyvKart, NomPl) Then
 					For sh = 0 To 1
-						' MC/IC lines are vertical, so only the longitude gap counts; sh 0 is MC,
-						' 1 is IC.
-						If System.Math.Abs(Dolg - SwEphCalc.glMC_IC(sh, NomPl, NomVyvKart)) <= Orbis Then
+						' MC/IC lines are vertical, so only the longitude gap counts, the shorter way
+						' round; sh 0 is MC, 1 is IC.
+						If System.Math.Abs(ZnOt_180Do180(Dolg - SwEphCalc.glMC_IC(sh, NomPl, NomVyvKart))) <= Orbis Then
 							'Корректировка строки подходящих линий у "инф.указателя" по восходам/ закатам, кульминациям прямых и обратных дирекций
 							KolLinVOrbe = KolLinVOrbe + 1
 							If StrTip1 = 1 Then
@@ -93,21 +93,25 @@ Partial Public Class Form1
 					KoorMC_IC = 777
 					' Curve samples sit RastT degrees apart. iVG and MinMax are 1-based segment
 					' numbers covering Dolg ± Orbis, and MinMax gets an extra 1 so the segment
-					' holding the right edge is tested too.
+					' holding the right edge is tested too. Across ±180 MinMax counts on by one
+					' turn and j is the segment number within the turn.
 					iVG = Fix((ZnOt_180Do180(Dolg - Orbis) + 180) / RastT) + 1
 					MinMax = Fix((ZnOt_180Do180(Dolg + Orbis) + 180) / RastT) + 1 + 1
+					If MinMax < iVG Then MinMax = MinMax + SwEphCalc.glKPnAs + 1
 					For i = iVG To MinMax
-						If i <= SwEphCalc.glKPnAs Then
-							TekDl = SwEphCalc.glPntX(i - 1)
-							PntX_Asc1 = SwEphCalc.glPntAsc(i - 1, NomPl, NomVyvKart)
-							PntX_Asc2 = SwEphCalc.glPntAsc(i, NomPl, NomVyvKart)
+						j = (i - 1) Mod (SwEphCalc.glKPnAs + 1) + 1
+						If j <= SwEphCalc.glKPnAs Then
+							TekDl = SwEphCalc.glPntX(j - 1)
+							PntX_Asc1 = SwEphCalc.glPntAsc(j - 1, NomPl, NomVyvKart)
+							PntX_Asc2 = SwEphCalc.glPntAsc(j, NomPl, NomVyvKart)
 						Else
 							TekDl = SwEphCalc.glPntX(SwEphCalc.glKPnAs)
 							PntX_Asc1 = SwEphCalc.glPntAsc(SwEphCalc.glKPnAs, NomPl, NomVyvKart)
 							PntX_Asc2 = SwEphCalc.glPntAsc(0, NomPl, NomVyvKart)
 						End If
-						TekDlNad = TekDl + RastT
-						V1 = New PointF(TekDl, PntX_Asc1)
+						' The segment is measured on the side of ±180 where the cursor is.
+						TekDlNad = Dolg + ZnOt_180Do180(TekDl - Dolg) + RastT
+						V1 = New PointF(TekDlNad - RastT, PntX_Asc1)
 						V2 = New PointF(TekDlNad, PntX_Asc2)
 						SmMHVG = Distance_Point_to_Otrezok(TochkaShDl, V1, V2, PntPntX)
 						If SmMHVG < KoorMC_IC Then
@@ -333,8 +337,14 @@ Partial Public Class Form1
 		glBegMY = MousePosition.Y
 		
 		If e.Button = Windows.Forms.MouseButtons.Right Then
-			XRisPlus = MousePosition.X - Me.DesktopLocation.X - Panel1.Location.X - PictureBox1.Location.X + CInt(NastrParam.Popr_X.Text)
-			YRisPlus = MousePosition.Y - Me.DesktopLocation.Y - Panel1.Location.Y - PictureBox1.Location.Y + CInt(NastrParam.Popr_Y.Text)
+			' Non-numeric correction text is reported as in MouseMove, and the click is skipped.
+			Try
+				XRisPlus = MousePosition.X - Me.DesktopLocation.X - Panel1.Location.X - PictureBox1.Location.X + CInt(NastrParam.Popr_X.Text)
+				YRisPlus = MousePosition.Y - Me.DesktopLocation.Y - Panel1.Location.Y - PictureBox1.Location.Y + CInt(NastrParam.Popr_Y.Text)
+			Catch AnyException As System.Exception
+				MsgBox("Exception  Koor ### " & vbNewLine & AnyException.Message)
+				Exit Sub
+			End Try
 			Dim Masst_Ris As Double = CDbl(MashtRis.Value) / 100.0#
 			Shir = 90 - glKoefXY * YRisPlus / Masst_Ris
 			Dolg = glKoefXY * XRisPlus / Masst_Ris - 180.0#
@@ -359,7 +369,7 @@ Partial Public Class Form1
 	
 	Private Sub MenuImageSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuImageSave.Click
 		SaveFileDialog1.Filter = "Images|*.JPG"
-		SaveFileDialog1.ShowDialog()
+		If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 		If SaveFileDialog1.FileName = "" Then Exit Sub
 		' Always saved as JPEG, whatever extension was typed.
 		PictureBox1.Image.Save(SaveFileDialog1.FileName, Imaging.ImageFormat.Jpeg)
@@ -401,12 +411,14 @@ Partial Public Class Form1
 			tekDegr = tekDegr - 30 * (kol - 1)
 			PP2P.WriteLine("H" & Format(i, "00") & "=" & Format(kol, "00 ") & SwEphCalc.OutDegGrMinPo2zn(tekDegr))
 		Next i
-		' P.IN must be closed before PERE.EXE runs so its contents are on disk; the call waits up
-		' to 50 seconds.
+		' P.IN must be closed before PERE.EXE runs so its contents are on disk; what PERE.EXE prints
+		' goes to Pereez.txt, waiting up to 50 seconds.
 		PP2P.Close()
-		kol = Shell("PERE.EXE >Pereez.txt", AppWinStyle.Hide, True, 50000)
+		Dim Pere As Process = Process.Start(New ProcessStartInfo("PERE.EXE") With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = System.Text.Encoding.Default})
+		Dim PereVyvod As System.Threading.Tasks.Task(Of String) = Pere.StandardOutput.ReadToEndAsync()
+		System.IO.File.WriteAllText("Pereez.txt", If(PereVyvod.Wait(50000), PereVyvod.Result, ""), System.Text.Encoding.Default)
 		
-		' A missing Pereez.txt throws here.
+		' Pereez.txt is empty when PERE.EXE printed nothing within the wait.
 		TextFajl = New System.IO.StreamReader("Pereez.txt", System.Text.Encoding.Default)
 		fout = New System.IO.StreamWriter("Pereezd.txt", False, System.Text.Encoding.Default)
 		fout.WriteLine("Дата и время GMT = " & DateTimePicker1.Text)
@@ -447,6 +459,7 @@ Partial Public Class Form1
 		' saved picture lacks it.
 		x = PictureBox1.CreateGraphics()
 		x.DrawRectangle(myPen, r)
+		x.Dispose() : myPen.Dispose()
 		
 		SwEphCalc.SwEphCalc_House(glShir_lat, glDolg_lon)
 		InterpPereezda(glShir_lat, glDolg_lon)

@@ -342,7 +342,7 @@ Partial Public Class Form1
 
         'Вызов в случае наличия открытой формы отображения ТЕКУЩЕГО положения Урана на момент 1-й карты + 
         'есть место для ввода места для интерполяции на выбранной карте
-        If PoGorodam.WindowState = FormWindowState.Minimized Then
+        If PoGorodam.Visible Then
             PoGorodam.WindowState = FormWindowState.Normal
             PoGorodam.IzmNasPunktOrbis()
         End If
@@ -362,7 +362,7 @@ Partial Public Class Form1
 
         'Вызов в случае наличия открытой формы отображения ТЕКУЩЕГО положения Урана на момент 2-й карты + 
         'есть место для ввода места для интерполяции на выбранной карте
-        If PoGorodam.WindowState = FormWindowState.Minimized Then
+        If PoGorodam.Visible Then
             PoGorodam.WindowState = FormWindowState.Normal
             PoGorodam.IzmNasPunktOrbis()
         End If

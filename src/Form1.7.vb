@@ -50,10 +50,10 @@ Partial Public Class Form1
         FileCCG.WriteLine(" Орбис ccg = " & NastrParam.nudOrbCCG.Text)
         FileCCG.WriteLine("")
 
-        ' Shift between the two charts is the absolute planet 0 right-ascension difference between
-        ' acg (index 1) and ccg (index 0), e.g. 100 and 40 give 60; this must run after the
-        ' optional BtnSmeshen shift.
-        glVelSmesh2Karty = Math.Abs(ZnOt_180Do180(SwEphCalc.glPlanEquator(0, 0, 1) - SwEphCalc.glPlanEquator(0, 0, 0)))
+        ' Shift between the two charts is the planet 0 right ascension of ccg (index 0) less that of
+        ' acg (index 1), so subtracting it puts ccg planet 0 on acg planet 0, e.g. acg 100 and ccg
+        ' 40 give -60; this must run after the optional BtnSmeshen shift.
+        glVelSmesh2Karty = ZnOt_180Do180(SwEphCalc.glPlanEquator(0, 0, 0) - SwEphCalc.glPlanEquator(0, 0, 1))
 
         FileCCG.WriteLine(" ===== ПОВСЕМЕСТНЫЕ АСПЕКТЫ:")
 
@@ -78,9 +78,8 @@ Partial Public Class Form1
                     'сравнение Mc-Ic сместившихся ccg-планет с долготой Места1
                     For iPl = 0 To 1                                 'Mc,Ic
                         dbCorDolg1 = ZnOt_180Do180(SwEphCalc.glMC_IC(iPl, iPl1, 0) - glVelSmesh2Karty)     'сдвинем Мc ccg
-                        ' The distance is the raw absolute difference, without wrapping around
-                        ' 360.
-                        dbVelLunBystr = Math.Abs(dbCorDolg1 - glDolg_lon) 'расстояние в градусах до долготы Места1
+                        ' The distance is taken the shorter way round, across ±180 too.
+                        dbVelLunBystr = Math.Abs(ZnOt_180Do180(dbCorDolg1 - glDolg_lon)) 'расстояние в градусах до долготы Места1
 
                         If dbVelLunBystr <= NastrParam.nudOrbCCG.Value Then
                             FileCCG.WriteLine(" " & strCCGACG(iSmesh) & SearchString(0) & " " & SwEphCalc.glStrNaPL(iPl1) & "/" & Mc_Ic(iPl) & " = долготе Места1 (аспект= 0, точность=" & SwEphCalc.OutDeg(dbVelLunBystr) & ")")
@@ -159,7 +158,7 @@ Partial Public Class Form1
                     End If
 
                     '08.2007
-                    dbVelLunBystr = Math.Abs(dbGlVrem1900Tekush - glDolg2lon) 'расстояние в градусах до долготы Места2
+                    dbVelLunBystr = Math.Abs(ZnOt_180Do180(dbGlVrem1900Tekush - glDolg2lon)) 'расстояние в градусах до долготы Места2
 
                     If dbVelLunBystr <= NastrParam.nudOrbCCG.Value Then
                         FileCCG.WriteLine(" " & strCCGACG(iSmesh) & SearchString(0) & " " & SwEphCalc.glStrNaPL(iPl1) & "/" & Mc_Ic(iPl) & " = долготе Места2 (аспект= 0, точность=" & SwEphCalc.OutDeg(dbVelLunBystr) & ")")

@@ -107,7 +107,7 @@ Public Class PoGorodam
     '*------------------------------------------------------------------------------------------*
 
     Public Sub LoadGoroda()
-        Dim BuforGorNas(0) As String
+        Dim BuforGorNas(-1) As String
         Dim Gorod As Integer, KoliG As Integer, StrokaG As String, NomerG As Integer
         NomerG = -1
         Me.cmbGoroda.Items.Clear()
@@ -133,6 +133,8 @@ Public Class PoGorodam
         Dim SH As Short, SD As Short
         Dim StrKoord As String
         StrokaGor = Me.cmbGoroda.Text
+        ' With no city chosen yet, the current place (at first 55N45 037E37) is read back.
+        If StrokaGor = "" Then StrokaGor = ShirToGrMin(ShirDesGr) & " " & DolgToGrMin(DolgDesGr)
         SD = InStrRev(StrokaGor, " ")
         ' Longitude token as in "037E37": degrees in characters 1-3, the letter, minutes in 5-6.
         ' Here Shirota holds degrees and Dolgota minutes, so 37 + 37/60 = 37.6167.
@@ -158,10 +160,10 @@ Public Class PoGorodam
             ShirDesGr = -ShirDesGr
         End If
         ' Each assignment raises ValueChanged and recomputes, and the call below recomputes once
-        ' more. A value outside -90..90 makes NumericUpDown throw, as with a city at 89.5 and an
-        ' orb of 1.
-        Me.nudShirOt.Value = ShirDesGr - Me.nudOrbisShir.Value
-        Me.nudShirDo.Value = ShirDesGr + Me.nudOrbisShir.Value
+        ' more. Both values are held within -90..90, the range of the boxes, so a city at 89.5 and
+        ' an orb of 1 give 88.5..90.
+        Me.nudShirOt.Value = Math.Max(ShirDesGr - Me.nudOrbisShir.Value, Me.nudShirOt.Minimum)
+        Me.nudShirDo.Value = Math.Min(ShirDesGr + Me.nudOrbisShir.Value, Me.nudShirDo.Maximum)
         Call ShirotnPeres()
     End Sub
 
@@ -285,7 +287,7 @@ Public Class PoGorodam
         Dim ShirDolMinP2 As PointF
         Dim ShirDolP As PointF
         Dim Npx0 As Double, Kpx0 As Double, shirasmin As Double, shirascmax As Double
-        Dim Start As Short
+        Dim Start, j As Short
 
         'РАССТОЯНИЕ ОТ ТОЧКИ ДО ОТРЕЗКА
         Dim shirasP0, shirasP1, minshirasP1P0 As Double, ShirPer As Double
@@ -309,7 +311,7 @@ Public Class PoGorodam
         For NomerLin = 0 To glKolRPlT
             If Form1.FunVyvoditTekPL(NumVyK, NomerLin) = True Then
                 For I3 = 0 To 1 'Цикл по Мс/Ic
-                    If Math.Abs(Dolg - glMC_IC(I3, NomerLin, NumVyK)) <= Orbis Then
+                    If Math.Abs(ZnOt_180Do180(Dolg - glMC_IC(I3, NomerLin, NumVyK))) <= Orbis Then
                         KolLinVOrbe += 1
                         If StrTip1 = 1 Then
                             StrLinVOrbe = StrLinVOrbe & " " & glStrNaPL(NomerLin) & "/" & McIc(I3)
@@ -326,18 +328,22 @@ Public Class PoGorodam
                 shirasmin = 777 'присвоение большой величины
                 Npx0 = Fix((ZnOt_180Do180(Dolg - Orbis) + 180) / RazlX) + 1
                 Kpx0 = Fix((ZnOt_180Do180(Dolg + Orbis) + 180) / RazlX) + 1 + 1
+                ' Across ±180 the end counts on by one turn; j is the segment within the turn.
+                If Kpx0 < Npx0 Then Kpx0 = Kpx0 + glKPnAs + 1
                 For Start = Npx0 To Kpx0
-                    If Start <= glKPnAs Then
-                        shirasP0 = glPntX(Start - 1)
-                        shirasP1 = glPntAsc(Start - 1, NomerLin, NumVyK)
-                        minshirasP1P0 = glPntAsc(Start, NomerLin, NumVyK)
+                    j = (Start - 1) Mod (glKPnAs + 1) + 1
+                    If j <= glKPnAs Then
+                        shirasP0 = glPntX(j - 1)
+                        shirasP1 = glPntAsc(j - 1, NomerLin, NumVyK)
+                        minshirasP1P0 = glPntAsc(j, NomerLin, NumVyK)
                     Else
                         shirasP0 = glPntX(glKPnAs)
                         shirasP1 = glPntAsc(glKPnAs, NomerLin, NumVyK)
                         minshirasP1P0 = glPntAsc(0, NomerLin, NumVyK)
                     End If
-                    shirascmax = shirasP0 + RazlX
-                    ShirDolP1 = New PointF(shirasP0, shirasP1)
+                    ' The segment is measured on the side of ±180 where the city is.
+                    shirascmax = Dolg + ZnOt_180Do180(shirasP0 - Dolg) + RazlX
+                    ShirDolP1 = New PointF(shirascmax - RazlX, shirasP1)
                     ShirDolMinP2 = New PointF(shirascmax, minshirasP1P0)
                     ShirPer = Distance_Point_to_Otrezok(ShirDolP, ShirDolP1, ShirDolMinP2, Ppr)
                     If ShirPer < shirasmin Then

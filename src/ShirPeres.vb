@@ -115,7 +115,7 @@ Partial Public Class ShirPeres
         Dim I, J As Integer
         Dim NomerNP As Int32
         Dim NazvNasPunkta As String
-        Dim Nazvaniya(0), DolgGrStr, ShirGrStr As String
+        Dim Nazvaniya(-1), DolgGrStr, ShirGrStr As String
 
         J = -1
         cmbGoroda.Items.Clear()
@@ -177,10 +177,10 @@ Partial Public Class ShirPeres
             ShirDesGr = -ShirDesGr
         End If
 
-        ' Each assignment raises ValueChanged, so the table is rebuilt twice. Both values must
-        ' stay within -90..90 or NumericUpDown throws, e.g. latitude 75 with orbis 30 gives 105.
-        nudShirOt.Value = ShirDesGr - nudOrbisShir.Value
-        nudShirDo.Value = ShirDesGr + nudOrbisShir.Value
+        ' Each assignment raises ValueChanged, so the table is rebuilt twice. Both values are held
+        ' within -90..90, the range of the boxes, e.g. latitude 75 with orbis 30 gives 90.
+        nudShirOt.Value = Math.Max(ShirDesGr - nudOrbisShir.Value, nudShirOt.Minimum)
+        nudShirDo.Value = Math.Min(ShirDesGr + nudOrbisShir.Value, nudShirDo.Maximum)
 
     End Sub
 

@@ -34,6 +34,10 @@ Public Class ChartTests
         Assert.Equal(SwissEph.swe_julday(2009, 10, 1, 15, 1), SwEphCalc.glCuspidy(0, 0))
         Nastr.cmbPeriod.SelectedIndex = 2
         Nastr.nudVelichIzm2K.Value = 1
+        ' Delete edits the box; the File menu does not take the key.
+        Forma.txbDataVr2.Select(0, 0)
+        Klavisha(Forma.txbDataVr2, Keys.Delete)
+        Assert.Equal("1.10.2009 15:00", Forma.txbDataVr2.Text)
         Forma.Close()
     End Sub
 

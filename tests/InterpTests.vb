@@ -22,6 +22,14 @@ Public Class InterpTests
                    End Sub)
         Assert.Empty(SModalnymi(Sub() Vyzvat(Forma.PictureBox1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))))
         Assert.Contains("широта=10°00'", File.ReadAllText("Pereezd.txt"))
+        ' A screen correction that is not a number: the click is reported, not thrown.
+        Nastr.Popr_X.Text = ""
+        Dim Klik = SModalnymi(Sub()
+                                  Vyzvat(Forma.PictureBox1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+                                  Vyzvat(Forma.PictureBox1, "OnClick", EventArgs.Empty)
+                              End Sub)
+        Assert.Equal(2, Klik.Count)
+        Assert.StartsWith("Exception  Koor", Klik(1))
         Forma.Close()
     End Sub
 
@@ -42,6 +50,14 @@ Public Class InterpTests
         Okno.chbGorod.Checked = False
         Assert.Equal(-60D, Okno.nudShirOt.Value)
         Assert.Equal(70D, Okno.nudShirDo.Value)
+        ' A far northern place and the widest orb: the range stops at 90.
+        Okno.nudOrbisShir.Value = 30
+        Okno.cmbGoroda.SelectedIndex = Okno.cmbGoroda.Items.Add("Reykjavik 64N08 021W56")
+        Assert.Equal(90D, Okno.nudShirDo.Value)
+        ' No city over the population threshold: an empty list.
+        Form1.glGT_Naselen = Integer.MaxValue
+        Okno.LoadGoroda()
+        Assert.Equal(0, Okno.cmbGoroda.Items.Count)
         Forma.Close()
     End Sub
 
@@ -65,6 +81,12 @@ Public Class InterpTests
         Okno.IzmNasPunktOrbis()
         Assert.Contains("Card 1 + card 2:", Okno.RichTextBox1.Text)
         Assert.Contains("Интерпретация линий 2-й карты:", Okno.RichTextBox1.Text)
+        Okno.nudOrbisShir.Value = 30
+        Okno.cmbGoroda.SelectedIndex = Okno.cmbGoroda.Items.Add("Reykjavik 64N08 021W56")
+        Assert.Equal(90D, Okno.nudShirDo.Value)
+        Form1.glGT_Naselen = Integer.MaxValue
+        Okno.LoadGoroda()
+        Assert.Equal(0, Okno.cmbGoroda.Items.Count)
         Forma.Close()
     End Sub
 
@@ -72,6 +94,7 @@ Public Class InterpTests
     Public Sub J15_RelocationWritesPInRunsPereAndShowsPereezd()
         Dim Forma = NovayaForma()
         File.Delete("Pereezd.txt")
+        File.Delete("Pereez.txt")
         Forma.mnuPereezd.PerformClick()
         Dim PIn As String = File.ReadAllText("P.IN")
         Assert.Matches("P01=09 27°30' ", PIn)
@@ -97,6 +120,10 @@ Public Class InterpTests
         Next
         Assert.Contains(" ccg SUN  =  acg SUN (аспект=  0, точность=0°00')", Otchet)
         Assert.Contains(" ccg SAT  =  acg SAT (аспект=  0, точность=0°00')", Otchet)
+        ' Two months earlier: the shifted pass moves the ccg Sun onto the acg Sun.
+        Forma.txbDataVr2.Text = "20.10.1946 00:00"
+        Forma.MnuCCG.PerformClick()
+        Assert.Equal(0, ChartTests.Norm180(SwEphCalc.glPlanEquator(0, 0, 0) - Form1.glVelSmesh2Karty - SwEphCalc.glPlanEquator(0, 0, 1)), 6)
         Forma.Close()
     End Sub
 
@@ -136,6 +163,39 @@ Public Class InterpTests
         Assert.Matches("^\w+/(MC|IC)2\*\w+/(As|Ds)|, \w+/(As|Ds)\*\w+/(As|Ds)2", Stroka)
         Assert.DoesNotMatch("\w+/(As|Ds)\*\w+/(As|Ds)(,|$)", Stroka)
         Assert.Equal(" Sun, Moon, , Mars", Form1.Prob2ZapPr(" Sun Moon  Mars "))
+
+        ' Each later partner starts its first step from point 0 of line n1 too: the Sun goes
+        ' 0 -> 10 in the first step and Mercury stays at 5, after a pass with the Moon.
+        For Each Karta In {1, 0}
+            SwEphCalc.glPntAsc(0, 0, Karta) = 0 : SwEphCalc.glPntAsc(1, 0, Karta) = 10 : SwEphCalc.glPntAsc(SwEphCalc.glKPnAs, 0, Karta) = 20
+        Next
+        SwEphCalc.glPntAsc(0, 2, 1) = 5 : SwEphCalc.glPntAsc(1, 2, 1) = 5
+        SwEphCalc.glPntAsc(0, 1, 1) = 5 : SwEphCalc.glPntAsc(1, 1, 1) = 5
+        For Each Rezhim In {1, 3}
+            SwEphCalc.glKolPeres = -1
+            If Rezhim = 1 Then IskShPeresLin(1, 4, 6) Else IskShPeresLin3(3, 4, 6)
+            Dim Para As String = SwEphCalc.glStrNaPL(0) & SwEphCalc.glStrNaPL(If(Rezhim = 1, 2, 1))
+            Assert.Contains(Enumerable.Range(0, SwEphCalc.glKolPeres + 1), Function(k) SwEphCalc.glPeresLin(1, k) & SwEphCalc.glPeresLin(3, k) = Para AndAlso Math.Abs(SwEphCalc.glPeresLin(5, k) + 179.5) < 0.001)
+        Next
+        Forma.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LineSearchesReachAcrossTheDateLine()
+        Dim Forma = NovayaForma()
+        Forma.mnuPoGorodam.PerformClick()
+        Dim Okno = Pole(Of PoGorodam)(Forma, "PoGorodam")
+        ' The Sun's MC 0.22° east across ±180; the Moon's As/Ds curve flat west of ±180 and
+        ' steep east of it, so only its part east of the line is within 0.3°.
+        SwEphCalc.glMC_IC(0, 0, 1) = -179.8
+        SwEphCalc.glPntAsc(SwEphCalc.glKPnAs, 1, 1) = 0 : SwEphCalc.glPntAsc(0, 1, 1) = 0 : SwEphCalc.glPntAsc(1, 1, 1) = 10
+        Dim Stroka1 As String = "", Stroka2 As String = "", Kol As Short
+        Forma.PoiskLinijVOrbe(1, 0.5, 179.98, 0.3, 0, Stroka1, Kol)
+        Okno.PoiskLinijVOrbe(1, 0.5, 179.98, 0.3, 0, Stroka2, Kol)
+        For Each Stroka In {Stroka1, Stroka2}
+            Assert.Contains(" @p01h10", Stroka)
+            Assert.Matches(" @p02h0[17]", Stroka)
+        Next
         Forma.Close()
     End Sub
 

@@ -16,6 +16,7 @@ Public Module Pomoshch
         Form1.glClickBtnHoros = False
         Form1.glIn1AKGL2Per = 1
         Form1.glChk2Kar = False
+        Form1.glGT_Naselen = 1000000
         Dim Forma As New Form1()
         Forma.Show()
         Application.DoEvents()
@@ -42,6 +43,17 @@ Public Module Pomoshch
             Tip = Tip.BaseType
         Loop
         Tip.GetMethod(Metod, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly).Invoke(Obj, Args)
+    End Sub
+
+    ''' <summary>Answers a file dialog with its Open/Save button, for the file name it was given.</summary>
+    Public Sub Prinyat(ByVal Dialog As Form)
+        Dialog.AcceptButton.PerformClick()
+    End Sub
+
+    ''' <summary>A key pressed in Kontrol, as the message loop hands it on: shortcuts first, then the control.</summary>
+    Public Sub Klavisha(ByVal Kontrol As Control, ByVal Klav As Keys)
+        Dim Soobshchenie As Message = Message.Create(Kontrol.Handle, &H100, New IntPtr(Klav), IntPtr.Zero)
+        If Not Kontrol.PreProcessMessage(Soobshchenie) Then Vyzvat(Kontrol, "WndProc", Soobshchenie)
     End Sub
 
     ''' <summary>

@@ -23,18 +23,27 @@ Public Class StartTests
             Bmp.Save(Kartinka, Imaging.ImageFormat.Png)
         End Using
         Forma.OpenFileDialog1.FileName = Kartinka
-        SModalnymi(Sub() Forma.FileOpen.PerformClick())
+        SModalnymi(Sub() Forma.FileOpen.PerformClick(), AddressOf Prinyat)
         Assert.Equal(720, Forma.PictureBox1.Image.Width)
         Assert.Equal(0.5, Pole(Of Double)(Forma, "glKoefXY"))
+        ' Open, then cancelled: the picture and its scale stay.
+        Forma.MashtRis.Value = 200
+        SModalnymi(Sub() Forma.FileOpen.PerformClick())
+        Assert.Equal(200D, Forma.MashtRis.Value)
 
-        Dim Jpeg As String = Path.GetTempFileName()
+        Dim Jpeg As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".jpg")
         Forma.SaveFileDialog1.FileName = Jpeg
-        SModalnymi(Sub() Forma.MenuImageSave.PerformClick())
+        SModalnymi(Sub() Forma.MenuImageSave.PerformClick(), AddressOf Prinyat)
         Dim Bajty() As Byte = File.ReadAllBytes(Jpeg)
         Assert.Equal(New Byte() {&HFF, &HD8}, Bajty.Take(2).ToArray())
+        ' Save as, then cancelled: the file saved before is not written again.
+        File.Delete(Jpeg)
+        SModalnymi(Sub() Forma.MenuImageSave.PerformClick())
+        Assert.False(File.Exists(Jpeg))
+        SModalnymi(Sub() Forma.MenuImageSave.PerformClick(), AddressOf Prinyat)
         ' The saved JPEG opens and is drawn under the lines.
         Forma.OpenFileDialog1.FileName = Jpeg
-        SModalnymi(Sub() Forma.FileOpen.PerformClick())
+        SModalnymi(Sub() Forma.FileOpen.PerformClick(), AddressOf Prinyat)
         Application.DoEvents()
         Dim Narisovano As New Bitmap(1, 1)
         Graphics.FromImage(Narisovano).CopyFromScreen(Forma.PictureBox1.PointToScreen(New Point(360, 300)), Point.Empty, New Size(1, 1))
@@ -151,6 +160,43 @@ Public Class StartTests
                        CType(Dialog, FormAbout).btnOK.PerformClick()
                    End Sub)
         Assert.Equal("О программе", Pokazano)
+        Forma.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EclipseAtlasEditsOpensAtItsZoomAndCancels()
+        Dim Forma = NovayaForma()
+        Dim Atlas As New AtlSolnZatm()
+        Atlas.Show()
+        Application.DoEvents()
+        ' Delete edits the zoom box; the File menu does not take the key.
+        Dim Vvod As TextBox = Atlas.MashtRis.Controls.OfType(Of TextBox)().First()
+        Dim Bylo As String = Vvod.Text
+        Vvod.Select(0, 0)
+        Klavisha(Vvod, Keys.Delete)
+        Assert.Equal(Bylo.Substring(1), Vvod.Text)
+
+        ' A picture opened at the box's zoom: the right edge of the box is longitude +180.
+        Dim Kartinka As String = Path.GetTempFileName() & ".png"
+        Using Bmp As New Bitmap(400, 100)
+            Bmp.Save(Kartinka, Imaging.ImageFormat.Png)
+        End Using
+        Atlas.OpenFileDialog1.FileName = Kartinka
+        SModalnymi(Sub() Atlas.FileOpen.PerformClick(), AddressOf Prinyat)
+        Assert.Equal(400, Atlas.PictureBox1.Image.Width)
+        Assert.Equal(180, Pole(Of Double)(Atlas, "glKoefXY") * Atlas.PictureBox1.Width / (Atlas.MashtRis.Value / 100) - 180, 6)
+
+        ' Cancelled Open and Save as: the turned picture stays, nothing is written.
+        Atlas.RotateLeft.PerformClick()
+        SModalnymi(Sub() Atlas.FileOpen.PerformClick())
+        Assert.Equal(100, Atlas.PictureBox1.Image.Width)
+        Dim Jpeg As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".jpg")
+        Atlas.SaveFileDialog1.FileName = Jpeg
+        SModalnymi(Sub() Atlas.MenuImageSave.PerformClick(), AddressOf Prinyat)
+        File.Delete(Jpeg)
+        SModalnymi(Sub() Atlas.MenuImageSave.PerformClick())
+        Assert.False(File.Exists(Jpeg))
+        Atlas.Dispose()
         Forma.Close()
     End Sub
 

@@ -1,7 +1,7 @@
 ' Stand-in for PERE.EXE, the maker's relocation interpreter (not part of the sources).
 ' Reads P.IN as InterpPereezda writes it (P01..P11 = sign, degree°minute' of each planet;
-' H01..H12 = the house cusps) and writes, to the file named by its ">name" argument (else to
-' standard output), the house each planet falls in by those cusps.
+' H01..H12 = the house cusps) and writes to standard output the house each planet falls in by
+' those cusps.
 Imports System.IO
 
 Module PERE
@@ -15,7 +15,7 @@ Module PERE
         Return (Znak - 1) * 30 + Grad + Minuta / 60.0
     End Function
 
-    Function Main(ByVal args() As String) As Integer
+    Function Main() As Integer
         Dim Planets As New List(Of Double), Cusps As New List(Of Double)
         For Each Line As String In File.ReadAllLines("P.IN", System.Text.Encoding.Default)
             If Line.Length > 5 AndAlso Line(3) = "=" Then
@@ -28,9 +28,6 @@ Module PERE
             Return 1
         End If
         Dim Output As TextWriter = Console.Out
-        If args.Length > 0 AndAlso args(0).StartsWith(">") Then
-            Output = New StreamWriter(args(0).Substring(1), False, System.Text.Encoding.Default)
-        End If
         Output.WriteLine("Планеты в домах выбранного места:")
         For p As Integer = 0 To Planets.Count - 1
             For h As Integer = 0 To 11
