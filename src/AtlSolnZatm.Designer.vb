@@ -42,7 +42,7 @@ Partial Class AtlSolnZatm
         Me.MainMenu1 = New System.Windows.Forms.MainMenu()
         Me.MnuServis = New System.Windows.Forms.MenuItem()
         Me.Parametry = New System.Windows.Forms.MenuItem()
-        Me.MenuНelp = New System.Windows.Forms.MenuItem()
+        Me.MenuHelp = New System.Windows.Forms.MenuItem()
         Me.MnuInstruct = New System.Windows.Forms.MenuItem()
         Me.MnuAbout = New System.Windows.Forms.MenuItem()
         Me.Panel1 = New System.Windows.Forms.Panel()
@@ -165,7 +165,7 @@ Partial Class AtlSolnZatm
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FileMenu, Me.ProcessMenu, Me.RotateMenu, Me.ViewMenu, Me.MnuServis, Me.MenuНelp})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FileMenu, Me.ProcessMenu, Me.RotateMenu, Me.ViewMenu, Me.MnuServis, Me.MenuHelp})
         '
         'MnuServis
         '
@@ -179,12 +179,12 @@ Partial Class AtlSolnZatm
         Me.Parametry.Index = 0
         Me.Parametry.Text = "Параметры"
         '
-        'MenuНelp
+        'MenuHelp
         '
-        Me.MenuНelp.Index = 5
-        Me.MenuНelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MnuInstruct, Me.MnuAbout})
-        Me.MenuНelp.Text = "Справка"
-        Me.MenuНelp.Visible = False
+        Me.MenuHelp.Index = 5
+        Me.MenuHelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MnuInstruct, Me.MnuAbout})
+        Me.MenuHelp.Text = "Справка"
+        Me.MenuHelp.Visible = False
         '
         'MnuInstruct
         '
@@ -362,7 +362,7 @@ Partial Class AtlSolnZatm
     Friend WithEvents MenuImageSave As System.Windows.Forms.MenuItem
     Public WithEvents glShir_geolat As System.Windows.Forms.TextBox
     Public WithEvents glDolg_geolon As System.Windows.Forms.TextBox
-    Friend WithEvents MenuНelp As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuHelp As System.Windows.Forms.MenuItem
     Friend WithEvents MnuAbout As System.Windows.Forms.MenuItem
     Friend WithEvents LBL_StatusBar1 As System.Windows.Forms.Label
     Friend WithEvents MnuInstruct As System.Windows.Forms.MenuItem

@@ -40,7 +40,7 @@ Public Class AtlSolnZatm
         End If
     End Sub
 
-    Private Sub Form1_Looad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub AtlSolnZatm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Degrees of longitude per image pixel at 100% zoom. Example: width 1942 gives about
         ' 0.185.
         glKoefXY = 360 / PictureBox1.Image.Width
@@ -284,26 +284,22 @@ Public Class AtlSolnZatm
     End Sub
 
     Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
-        Dim DKoordXY As Point
-        Dim FlgDKoordXY As Short = 0
         Dim KoordX, KoordY As Integer
-        Dim ShirinaTekForm, DolgtekForm As Double
-        Dim potKvadKoorX, potKvadKoorY As Double
-        Dim UglNaklxpl, UglVrxpl As Double
+        Dim Masst_Ris, Shir As Double
+        Dim Dolg As Double
         ' Screen position minus the form, panel and picture box offsets, plus the user corrections
         ' from NastrParam. When Panel1 scrolls, PictureBox1.Location goes negative, so subtracting
         ' it adds the scroll offset back. The Popr values must parse as integers or CInt throws.
         KoordX = CInt(Windows.Forms.Control.MousePosition.X - DesktopLocation.X - Panel1.Location.X - PictureBox1.Location.X + CInt(NastrParam.Popr_X.Text))
         KoordY = CInt(Windows.Forms.Control.MousePosition.Y - DesktopLocation.Y - Panel1.Location.Y - PictureBox1.Location.Y + CInt(NastrParam.Popr_Y.Text))
-        DKoordXY.X = KoordX : DKoordXY.Y = KoordY
-        ShirinaTekForm = CDbl(MashtRis.Value) / 100
+        Masst_Ris = CDbl(MashtRis.Value) / 100
         ' Converts pixels to degrees. Dividing by the zoom factor undoes MashtRis, and the top row
         ' maps to 90. The same glKoefXY serves both axes, so rows span 180 degrees only when the
         ' image is twice as wide as it is tall. Example: koef 0.18, zoom 1, Y 500 gives 90 - 90 =
         ' 0.
-        DolgtekForm = 90 - glKoefXY * KoordY / ShirinaTekForm
+        Shir = 90 - glKoefXY * KoordY / Masst_Ris
         ' The left edge maps to -180. Example: koef 0.18, zoom 2, X 2000 gives 180 - 180 = 0.
-        UglNaklxpl = glKoefXY * KoordX / ShirinaTekForm - 180
+        Dolg = glKoefXY * KoordX / Masst_Ris - 180
         '-----рисуем плюсик---------
         If NastrParam.chbRisPlusik.Checked Then
             Dim p As New System.Drawing.Pen(System.Drawing.Color.Red, 1)
@@ -354,13 +350,9 @@ Public Class AtlSolnZatm
     End Function
 
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
-        Dim DKoordXY As Point
-        Dim FlgDKoordXY As Short = 0
         Dim KoordX, KoordY As Integer
-        Dim ShirinaTekForm, DolgtekForm As Double
-        Dim potKvadKoorX, potKvadKoorY As Double
-        Dim UglNaklxpl, UglVrxpl As Double
-        Dim StrErr As String = ""
+        Dim Masst_Ris, Shir As Double
+        Dim Dolg As Double
         Try
             ' A non-numeric correction text makes CInt throw; the handler reports it and skips
             ' this move.
@@ -371,9 +363,9 @@ Public Class AtlSolnZatm
             KoordX = 0 : KoordY = 0
             Exit Sub
         End Try
-        ShirinaTekForm = CDbl(MashtRis.Value) / 100
-        DolgtekForm = 90 - glKoefXY * KoordY / ShirinaTekForm
-        UglNaklxpl = glKoefXY * KoordX / ShirinaTekForm - 180
+        Masst_Ris = CDbl(MashtRis.Value) / 100
+        Shir = 90 - glKoefXY * KoordY / Masst_Ris
+        Dolg = glKoefXY * KoordX / Masst_Ris - 180
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Me.Cursor = Cursors.SizeAll
@@ -390,30 +382,25 @@ Public Class AtlSolnZatm
             ' Coordinates go to the calculation window only while it is in the Normal state, not
             ' minimized or maximized.
             If SwEphCalc.WindowState = System.Windows.Forms.FormWindowState.Normal Then
-                SwEphCalc.SwEphCalc_House(DolgtekForm, UglNaklxpl)
+                SwEphCalc.SwEphCalc_House(Shir, Dolg)
                 SwEphCalc.Refresh()
             End If
         End If
     End Sub
 
     Private Sub PictureBox1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
-        Dim DKoordXY As Point
-        Dim FlgDKoordXY As Short = 0
         Dim KoordX, KoordY As Integer
-        Dim ShirinaTekForm, DolgtekForm As Double
-        Dim potKvadKoorX, potKvadKoorY As Double
-        Dim UglNaklxpl, UglVrxpl As Double
-        Dim StrWhereClick As String = ""
-        Dim StrErr As String = ""
+        Dim Masst_Ris, Shir As Double
+        Dim Dolg As Double
         ' Drag anchor for the pan in MouseMove, in screen coordinates.
         glBegMX = MousePosition.X
         glBegMY = MousePosition.Y
         If e.Button = Windows.Forms.MouseButtons.Right Then
             KoordX = CInt(Windows.Forms.Control.MousePosition.X - DesktopLocation.X - Panel1.Location.X - PictureBox1.Location.X + CInt(NastrParam.Popr_X.Text))
             KoordY = CInt(Windows.Forms.Control.MousePosition.Y - DesktopLocation.Y - Panel1.Location.Y - PictureBox1.Location.Y + CInt(NastrParam.Popr_Y.Text))
-            ShirinaTekForm = CDbl(MashtRis.Value) / 100
-            DolgtekForm = 90 - glKoefXY * KoordY / ShirinaTekForm
-            UglNaklxpl = glKoefXY * KoordX / ShirinaTekForm - 180
+            Masst_Ris = CDbl(MashtRis.Value) / 100
+            Shir = 90 - glKoefXY * KoordY / Masst_Ris
+            Dolg = glKoefXY * KoordX / Masst_Ris - 180
 
         End If
 

@@ -17,24 +17,24 @@ Partial Public Class Form1
         FileCCG = New StreamWriter("CCG_Rep.txt", False, System.Text.Encoding.Default)
         Dim tmp As Int32
         Dim StrAspect1, StrAspect2 As String                    '-- 28.12.06
-        Dim GlSh_Pl2CCG, GlSh_PlCur2ACG As Double
-        Dim GlTo_PlCur2ACG As Double
+        Dim PrVoshACG, RaznPrVosh As Double
+        Dim TochnAsp As Double
         Dim ic1, ic, iPl1, iPl, iAcgCcg, iSmesh As Short
         Dim Strka As String
 
         Strka = ""
         Dim rs As Short
-        Dim sTo_S1900, sDiapOs As Double
+        Dim ShirDo, ShirOt As Double
         Dim dbCorDolg1 As Double
-        Dim TempStr, TempStr2 As String
+        Dim TempStr As String
         Dim GradyTemp As Short
 
-        Dim dbGlVrem1900Tekush As Double
-        Dim dbVelLunBystr As Double
+        Dim dbTekDolg As Double
+        Dim dbRasst As Double
 
-        Dim SearchString() As String = New String() {"ccg", "acg"}
+        Dim NazvKart() As String = New String() {"ccg", "acg"}
 
-        Dim strCCGACG() As String = New String() {"      ", "Смещ. "}
+        Dim StrSmesh() As String = New String() {"      ", "Смещ. "}
         Dim Mc_Ic() As String = New String() {"Mc", "Ic"}
         '-----------------------------------------------
         If glSmeshenVkl Then
@@ -43,8 +43,8 @@ Partial Public Class Form1
         End If
 
 
-        FileCCG.WriteLine(vbCrLf & " " & SearchString(1) & " Дата/время1 = " & DateTimePicker1.Text)
-        FileCCG.WriteLine(" " & SearchString(0) & " Дата/время2 = " & txbDataVr2.Text)
+        FileCCG.WriteLine(vbCrLf & " " & NazvKart(1) & " Дата/время1 = " & DateTimePicker1.Text)
+        FileCCG.WriteLine(" " & NazvKart(0) & " Дата/время2 = " & txbDataVr2.Text)
         FileCCG.WriteLine(" Место1 (град.мин):  Широта=" & glShir_geolat.Text & "  Долгота=" & glDolg_geolon.Text)
         FileCCG.WriteLine(" Место2 (град.мин):  Широта=" & NastrParam.glShir2geolat.Text & "  Долгота=" & NastrParam.glDolg2geolon.Text)
         FileCCG.WriteLine(" Орбис ccg = " & NastrParam.nudOrbCCG.Text)
@@ -65,24 +65,24 @@ Partial Public Class Form1
             End If
 
             For iPl1 = 0 To SwEphCalc.glKolRPlT
-                dbGlVrem1900Tekush = SwEphCalc.glPlanEquator(0, iPl1, 0)
+                dbTekDolg = SwEphCalc.glPlanEquator(0, iPl1, 0)
                 If iSmesh = 1 Then
-                    dbGlVrem1900Tekush = dbGlVrem1900Tekush - glVelSmesh2Karty         'сдвигаем на величину скачка 180-0
+                    dbTekDolg = dbTekDolg - glVelSmesh2Karty         'сдвигаем на величину скачка 180-0
                     ' Only one wrap is applied, so the shifted right ascension returns to the
                     ' 0..360 range, e.g. 20 - 60 = -40 becomes 320.
-                    If dbGlVrem1900Tekush > 360 Then
-                        dbGlVrem1900Tekush -= 360
-                    ElseIf dbGlVrem1900Tekush < 0 Then
-                        dbGlVrem1900Tekush += 360
+                    If dbTekDolg > 360 Then
+                        dbTekDolg -= 360
+                    ElseIf dbTekDolg < 0 Then
+                        dbTekDolg += 360
                     End If
                     'сравнение Mc-Ic сместившихся ccg-планет с долготой Места1
                     For iPl = 0 To 1                                 'Mc,Ic
                         dbCorDolg1 = ZnOt_180Do180(SwEphCalc.glMC_IC(iPl, iPl1, 0) - glVelSmesh2Karty)     'сдвинем Мc ccg
                         ' The distance is taken the shorter way round, across ±180 too.
-                        dbVelLunBystr = Math.Abs(ZnOt_180Do180(dbCorDolg1 - glDolg_lon)) 'расстояние в градусах до долготы Места1
+                        dbRasst = Math.Abs(ZnOt_180Do180(dbCorDolg1 - glDolg_lon)) 'расстояние в градусах до долготы Места1
 
-                        If dbVelLunBystr <= NastrParam.nudOrbCCG.Value Then
-                            FileCCG.WriteLine(" " & strCCGACG(iSmesh) & SearchString(0) & " " & SwEphCalc.glStrNaPL(iPl1) & "/" & Mc_Ic(iPl) & " = долготе Места1 (аспект= 0, точность=" & SwEphCalc.OutDeg(dbVelLunBystr) & ")")
+                        If dbRasst <= NastrParam.nudOrbCCG.Value Then
+                            FileCCG.WriteLine(" " & StrSmesh(iSmesh) & NazvKart(0) & " " & SwEphCalc.glStrNaPL(iPl1) & "/" & Mc_Ic(iPl) & " = долготе Места1 (аспект= 0, точность=" & SwEphCalc.OutDeg(dbRasst) & ")")
                         End If
                     Next
                 End If
@@ -91,44 +91,44 @@ Partial Public Class Form1
                 If iSmesh = 1 And iPl1 = 0 Then ic = 1 Else ic = 0
                 'Поиск соединений, противостояний и квадратур для Карты места1
                 For iPl = ic To SwEphCalc.glKolRPlT                          '=20.11.06
-                    GlSh_Pl2CCG = SwEphCalc.glPlanEquator(0, iPl, 1)   'прямое восхождение ACG
-                    GlSh_PlCur2ACG = Math.Abs(dbGlVrem1900Tekush - GlSh_Pl2CCG) 'разница прямых восхождений
+                    PrVoshACG = SwEphCalc.glPlanEquator(0, iPl, 1)   'прямое восхождение ACG
+                    RaznPrVosh = Math.Abs(dbTekDolg - PrVoshACG) 'разница прямых восхождений
                     '----------------------------------------------- 30.03.06
-                    StrAspect1 = "   " : StrAspect2 = "  =  " : GlTo_PlCur2ACG = -777                   'тройной пробел, без аспекта =2 пробела + '=  '+2 пробела.
+                    StrAspect1 = "   " : StrAspect2 = "  =  " : TochnAsp = -777                   'тройной пробел, без аспекта =2 пробела + '=  '+2 пробела.
                     ' Aspects are tried in order square, opposition, conjunction and the first
                     ' within orb wins; the absolute difference lies in 0..360, so a square can sit
                     ' near 90 or near 270.
-                    GlTo_PlCur2ACG = Math.Min(Math.Abs(90 - GlSh_PlCur2ACG), Math.Abs(270 - GlSh_PlCur2ACG)) 'Квадратный аспект
-                    If GlTo_PlCur2ACG <= NastrParam.nudOrbCCG.Value Then
+                    TochnAsp = Math.Min(Math.Abs(90 - RaznPrVosh), Math.Abs(270 - RaznPrVosh)) 'Квадратный аспект
+                    If TochnAsp <= NastrParam.nudOrbCCG.Value Then
                         StrAspect2 = " EQU " : StrAspect1 = " 90" 'квадратный аспект
                     Else
-                        GlTo_PlCur2ACG = Math.Abs(180 - GlSh_PlCur2ACG)
-                        If GlTo_PlCur2ACG <= NastrParam.nudOrbCCG.Value Then
+                        TochnAsp = Math.Abs(180 - RaznPrVosh)
+                        If TochnAsp <= NastrParam.nudOrbCCG.Value Then
                             StrAspect1 = "180" 'противост. аспект
                         Else
                             ' Conjunction takes the shorter way round the circle, e.g. 359 and 1
                             ' give 358, then 360-358 = 2.
-                            GlTo_PlCur2ACG = Math.Min(GlSh_PlCur2ACG, Math.Abs(360 - GlSh_PlCur2ACG)) 'или соединение
+                            TochnAsp = Math.Min(RaznPrVosh, Math.Abs(360 - RaznPrVosh)) 'или соединение
                             ' With no aspect within orb, the pair is skipped and nothing is
                             ' written.
-                            If Not (GlTo_PlCur2ACG <= NastrParam.nudOrbCCG.Value) Then Continue For
+                            If Not (TochnAsp <= NastrParam.nudOrbCCG.Value) Then Continue For
                             StrAspect1 = "  0"
                         End If
                     End If
 
-                    FileCCG.WriteLine(" " & strCCGACG(iSmesh) & SearchString(0) & " " & SwEphCalc.glStrNaPL(iPl1) & StrAspect2 & SearchString(1) & " " & SwEphCalc.glStrNaPL(iPl) & " (аспект=" & StrAspect1 & ", точность=" & SwEphCalc.OutDeg(GlTo_PlCur2ACG) & ")")
+                    FileCCG.WriteLine(" " & StrSmesh(iSmesh) & NazvKart(0) & " " & SwEphCalc.glStrNaPL(iPl1) & StrAspect2 & NazvKart(1) & " " & SwEphCalc.glStrNaPL(iPl) & " (аспект=" & StrAspect1 & ", точность=" & SwEphCalc.OutDeg(TochnAsp) & ")")
                 Next iPl
             Next iPl1
         Next iSmesh
         '=============== 18.08.2007
         '---- Прогрессивное Место1 ----
-        dbGlVrem1900Tekush = ZnOt_180Do180(glDolg_lon + glRaznJD2i1Karty)
+        dbTekDolg = ZnOt_180Do180(glDolg_lon + glRaznJD2i1Karty)
         Strka = ""
         rs = 0
         ' Strka and rs are cleared before every search, and the result is written only when rs
         ' comes back above zero.
-        PoiskLinijVOrbe(3, glShir_lat, dbGlVrem1900Tekush, NastrParam.nudOrbCCG.Value, 1, Strka, rs) 'ПЕРЕМЕННЫЙ Орбис!
-        If rs > 0 Then FileCCG.WriteLine(" Прогрессивное место1 (широта=" & SwEphCalc.OutDeg(glShir_lat) & " долгота=" & SwEphCalc.OutDeg(dbGlVrem1900Tekush) & "): " & vbCrLf & Prob2ZapPr(Strka) & vbCrLf)
+        PoiskLinijVOrbe(3, glShir_lat, dbTekDolg, NastrParam.nudOrbCCG.Value, 1, Strka, rs) 'ПЕРЕМЕННЫЙ Орбис!
+        If rs > 0 Then FileCCG.WriteLine(" Прогрессивное место1 (широта=" & SwEphCalc.OutDeg(glShir_lat) & " долгота=" & SwEphCalc.OutDeg(dbTekDolg) & "): " & vbCrLf & Prob2ZapPr(Strka) & vbCrLf)
 
         '---- ЛОКАЛЬНЫЕ АСПЕКТЫ - МЕСТО2 --------
         FileCCG.WriteLine("")
@@ -141,27 +141,27 @@ Partial Public Class Form1
         If rs > 0 Then FileCCG.WriteLine(" Планеты в месте2 (широта=" & SwEphCalc.OutDeg(glShir2lat) & " долгота=" & SwEphCalc.OutDeg(glDolg2lon) & "): " & vbCrLf & Prob2ZapPr(Strka) & vbCrLf)
 
         '---- Прогрессивное Место2 ----
-        dbGlVrem1900Tekush = ZnOt_180Do180(glDolg2lon + glRaznJD2i1Karty)
+        dbTekDolg = ZnOt_180Do180(glDolg2lon + glRaznJD2i1Karty)
         Strka = ""
         rs = 0
-        PoiskLinijVOrbe(3, glShir2lat, dbGlVrem1900Tekush, NastrParam.nudOrbCCG.Value, 1, Strka, rs) 'ПЕРЕМЕННЫЙ Орбис!
-        If rs > 0 Then FileCCG.WriteLine(" Прогрессивное место2 (широта=" & SwEphCalc.OutDeg(glShir2lat) & " долгота=" & SwEphCalc.OutDeg(dbGlVrem1900Tekush) & "): " & vbCrLf & Prob2ZapPr(Strka) & vbCrLf)
+        PoiskLinijVOrbe(3, glShir2lat, dbTekDolg, NastrParam.nudOrbCCG.Value, 1, Strka, rs) 'ПЕРЕМЕННЫЙ Орбис!
+        If rs > 0 Then FileCCG.WriteLine(" Прогрессивное место2 (широта=" & SwEphCalc.OutDeg(glShir2lat) & " долгота=" & SwEphCalc.OutDeg(dbTekDolg) & "): " & vbCrLf & Prob2ZapPr(Strka) & vbCrLf)
 
         'аспекты Mc/Ic-линий с долготой Места2
         For iSmesh = 0 To 1
             For iPl1 = 0 To SwEphCalc.glKolRPlT
                 For iPl = 0 To 1
                     If iSmesh = 1 Then
-                        dbGlVrem1900Tekush = ZnOt_180Do180(SwEphCalc.glMC_IC(iPl, iPl1, 0) - glVelSmesh2Karty)
+                        dbTekDolg = ZnOt_180Do180(SwEphCalc.glMC_IC(iPl, iPl1, 0) - glVelSmesh2Karty)
                     Else
-                        dbGlVrem1900Tekush = ZnOt_180Do180(SwEphCalc.glMC_IC(iPl, iPl1, 0))
+                        dbTekDolg = ZnOt_180Do180(SwEphCalc.glMC_IC(iPl, iPl1, 0))
                     End If
 
                     '08.2007
-                    dbVelLunBystr = Math.Abs(ZnOt_180Do180(dbGlVrem1900Tekush - glDolg2lon)) 'расстояние в градусах до долготы Места2
+                    dbRasst = Math.Abs(ZnOt_180Do180(dbTekDolg - glDolg2lon)) 'расстояние в градусах до долготы Места2
 
-                    If dbVelLunBystr <= NastrParam.nudOrbCCG.Value Then
-                        FileCCG.WriteLine(" " & strCCGACG(iSmesh) & SearchString(0) & " " & SwEphCalc.glStrNaPL(iPl1) & "/" & Mc_Ic(iPl) & " = долготе Места2 (аспект= 0, точность=" & SwEphCalc.OutDeg(dbVelLunBystr) & ")")
+                    If dbRasst <= NastrParam.nudOrbCCG.Value Then
+                        FileCCG.WriteLine(" " & StrSmesh(iSmesh) & NazvKart(0) & " " & SwEphCalc.glStrNaPL(iPl1) & "/" & Mc_Ic(iPl) & " = долготе Места2 (аспект= 0, точность=" & SwEphCalc.OutDeg(dbRasst) & ")")
                     End If
                 Next
             Next iPl1
@@ -174,24 +174,24 @@ Partial Public Class Form1
         iSmesh = 0
         For iPl1 = 0 To SwEphCalc.glKolRPlT
 
-            dbVelLunBystr = Math.Abs(SwEphCalc.glPlanEquator(1, iPl1, 0) - glShir2lat) 'широтное расстояние в градусах
-            If dbVelLunBystr <= NastrParam.nudOrbCCG.Value Then
-                FileCCG.WriteLine(" Склонение " & SearchString(0) & " " & SwEphCalc.glStrNaPL(iPl1) & " = широте Места2 (аспект= 0, точность=" & SwEphCalc.OutDeg(dbVelLunBystr) & ")")
+            dbRasst = Math.Abs(SwEphCalc.glPlanEquator(1, iPl1, 0) - glShir2lat) 'широтное расстояние в градусах
+            If dbRasst <= NastrParam.nudOrbCCG.Value Then
+                FileCCG.WriteLine(" Склонение " & NazvKart(0) & " " & SwEphCalc.glStrNaPL(iPl1) & " = широте Места2 (аспект= 0, точность=" & SwEphCalc.OutDeg(dbRasst) & ")")
             End If
-            dbGlVrem1900Tekush = SwEphCalc.glPlanEquator(0, iPl1, 0)
+            dbTekDolg = SwEphCalc.glPlanEquator(0, iPl1, 0)
         Next
 
         'Широтные пересечения CCG-линий и ACG-линий (место2)
-        sDiapOs = glShir2lat - NastrParam.nudOrbCCG.Value : sTo_S1900 = glShir2lat + NastrParam.nudOrbCCG.Value
+        ShirOt = glShir2lat - NastrParam.nudOrbCCG.Value : ShirDo = glShir2lat + NastrParam.nudOrbCCG.Value
         ' The intersection counter is set to -1 before each of the two searches.
         SwEphCalc.glKolPeres = -1
-        IskShPeresLin3(3, sDiapOs, sTo_S1900)
+        IskShPeresLin3(3, ShirOt, ShirDo)
         'поиск широтных пересечений ccg-линий с acg-линиями: цикл для широты места2
         GetStrShirPer(TempStr, False)  'получаем строку широтных пересечений
         If TempStr <> "" Then FileCCG.WriteLine(" Широтные пересечения CCG-линий и ACG-линий (на широте Места2): " & vbCrLf & " " & TempStr & vbCrLf)
 
         SwEphCalc.glKolPeres = -1
-        IskShPeresLin(0, sDiapOs, sTo_S1900)
+        IskShPeresLin(0, ShirOt, ShirDo)
         'поиск широтных пересечений ccg-линий только между собой, широта места2
         GetStrShirPer(TempStr, True)  'получаем строку широтных пересечений
         If TempStr <> "" Then FileCCG.WriteLine(" Широтные пересечения CCG-линий между собой (на широте Места2): " & vbCrLf & " " & TempStr & vbCrLf)
@@ -203,17 +203,16 @@ Partial Public Class Form1
 
         ' acg is listed first, then ccg.
         For iAcgCcg = 1 To 0 Step -1 'Цикл 1-0: 1=acg, 0=ccg
-            FileCCG.WriteLine("    ---=== " & SearchString(iAcgCcg) & " ===--- ")
+            FileCCG.WriteLine("    ---=== " & NazvKart(iAcgCcg) & " ===--- ")
             For iPl1 = 0 To SwEphCalc.glKolRPlT
-                dbGlVrem1900Tekush = SwEphCalc.glPlanEquator(0, iPl1, iAcgCcg) 'прямое восхождение AсG, ccg-планеты
+                dbTekDolg = SwEphCalc.glPlanEquator(0, iPl1, iAcgCcg) 'прямое восхождение AсG, ccg-планеты
                 ' Sign index is whole 30-degree steps and the remainder is the degree within the
                 ' sign, e.g. 75.5 gives index 2 and 15.5.
-                GradyTemp = Fix(dbGlVrem1900Tekush / 30)
-                dbGlVrem1900Tekush -= 30 * GradyTemp
+                GradyTemp = Fix(dbTekDolg / 30)
+                dbTekDolg -= 30 * GradyTemp
                 ' --- 19.03.06
                 TempStr = Format(SwEphCalc.glPlanEquator(1, iPl1, iAcgCcg), "0.0000 ")
-                TempStr2 = TempStr.Replace(".", ",")
-                TempStr = TempStr2
+                TempStr = TempStr.Replace(".", ",")
                 ' Pads so the commas line up: one integer digit (comma at position 2) gets two
                 ' spaces, two characters (comma at 3, e.g. "-5,1234") get one.
                 ic1 = InStr(TempStr, ",")
@@ -225,7 +224,7 @@ Partial Public Class Form1
                     ' glPL2K values add nothing.
                     If glPL2K(iPl1) = 1 Then Strka = glStrProgr Else If glPL2K(iPl1) = 2 Then Strka = glStrDirek
                 End If
-                FileCCG.WriteLine(" " & SwEphCalc.glStrNaPL(iPl1) & ": " & SwEphCalc.OutDeg(dbGlVrem1900Tekush) & glNazvZnakovZodiakaRus(GradyTemp) & " " & TempStr & Strka)
+                FileCCG.WriteLine(" " & SwEphCalc.glStrNaPL(iPl1) & ": " & SwEphCalc.OutDeg(dbTekDolg) & glNazvZnakovZodiakaRus(GradyTemp) & " " & TempStr & Strka)
             Next iPl1
             FileCCG.WriteLine("")
         Next

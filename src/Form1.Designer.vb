@@ -46,7 +46,7 @@ Partial Public Class Form1
         Me.mnuPoGorodam = New System.Windows.Forms.MenuItem
         Me.MnuServis = New System.Windows.Forms.MenuItem
         Me.Parametry = New System.Windows.Forms.MenuItem
-        Me.MenuНelp = New System.Windows.Forms.MenuItem
+        Me.MenuHelp = New System.Windows.Forms.MenuItem
         Me.MnuInstruct = New System.Windows.Forms.MenuItem
         Me.MnuAbout = New System.Windows.Forms.MenuItem
         Me.StatusBar1 = New System.Windows.Forms.StatusBar
@@ -200,7 +200,7 @@ Partial Public Class Form1
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FileMenu, Me.ProcessMenu, Me.RotateMenu, Me.ViewMenu, Me.MnuGL_CCG, Me.mnuZatmen, Me.MnuPereezdy, Me.MnuServis, Me.MenuНelp})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FileMenu, Me.ProcessMenu, Me.RotateMenu, Me.ViewMenu, Me.MnuGL_CCG, Me.mnuZatmen, Me.MnuPereezdy, Me.MnuServis, Me.MenuHelp})
         '
         'MnuGL_CCG
         '
@@ -256,11 +256,11 @@ Partial Public Class Form1
         Me.Parametry.Index = 0
         Me.Parametry.Text = "Параметры"
         '
-        'MenuНelp
+        'MenuHelp
         '
-        Me.MenuНelp.Index = 8
-        Me.MenuНelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MnuInstruct, Me.MnuAbout})
-        Me.MenuНelp.Text = "Справка"
+        Me.MenuHelp.Index = 8
+        Me.MenuHelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MnuInstruct, Me.MnuAbout})
+        Me.MenuHelp.Text = "Справка"
         '
         'MnuInstruct
         '

@@ -50,7 +50,7 @@ Partial Public Class Form1
     End Function
 
 
-    Private Sub Form1_Looad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Degrees per pixel of the unscaled image, as if the image spans 360 degrees across. A
         ' 1440-pixel width gives 0.25. The same factor is used vertically.
@@ -485,11 +485,9 @@ Partial Public Class Form1
 
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
 
-        Dim x_polu As Integer, y_polu As Integer, Zoom_M As Double, Klass As Int16
+        Dim x_polu As Integer, y_polu As Integer, Zoom_M As Double
 
-        Dim Pen As Pen, Shir_G As Double, Drol_G As Double
-
-        Klass = False
+        Dim Pen As Pen, Dolg_G As Double, Shir_G As Double
 
         ' PictureBox1.Location goes negative when the auto-scrolling panel is scrolled, so
         ' subtracting it adds the scroll offset. Popr_X and Popr_Y corrections that are not whole
@@ -503,15 +501,11 @@ Partial Public Class Form1
             Exit Sub
         End Try
 
-        Dim pointDW As New Point
-        pointDW.X = x_polu
-        pointDW.Y = y_polu
-
         Zoom_M = Convert.ToDouble(MashtRis.Value) / 100
-        Drol_G = 90 - glKoefXY * y_polu / Zoom_M
-        ' Click to degrees: with glKoefXY 0.25, zoom 200% and x_polu 800, Shir_G = 0.25 * 800 / 2
-        ' - 180 = -80. Shir_G is -180 at the left edge, and Drol_G is 90 at the top edge.
-        Shir_G = glKoefXY * x_polu / Zoom_M - 180
+        Shir_G = 90 - glKoefXY * y_polu / Zoom_M
+        ' Click to degrees: with glKoefXY 0.25, zoom 200% and x_polu 800, Dolg_G = 0.25 * 800 / 2
+        ' - 180 = -80. Dolg_G is -180 at the left edge, and Shir_G is 90 at the top edge.
+        Dolg_G = glKoefXY * x_polu / Zoom_M - 180
 
         If NastrParam.chbRisPlusik.Checked Then
             Pen = New Pen(Color.Red, 1)

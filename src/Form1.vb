@@ -57,7 +57,7 @@ Partial Public Class Form1
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents rdbToDat1 As System.Windows.Forms.RadioButton
     Friend WithEvents rdbToDat2 As System.Windows.Forms.RadioButton
-    Friend WithEvents MenuНelp As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuHelp As System.Windows.Forms.MenuItem
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents bthDataVr2 As System.Windows.Forms.Button
     Friend WithEvents MnuServis As System.Windows.Forms.MenuItem

@@ -56,7 +56,7 @@ Partial Class NastrParam
         Me.btnColor2K = New System.Windows.Forms.Button
         Me.pcbColor2K = New System.Windows.Forms.PictureBox
         Me.Label10 = New System.Windows.Forms.Label
-        Me.сmbTranz2Ks = New System.Windows.Forms.ComboBox
+        Me.cmbTranz2Ks = New System.Windows.Forms.ComboBox
         Me.Label11 = New System.Windows.Forms.Label
         Me.Button2 = New System.Windows.Forms.Button
         Me.Label12 = New System.Windows.Forms.Label
@@ -103,7 +103,7 @@ Partial Class NastrParam
         Me.GroupBox5 = New System.Windows.Forms.GroupBox
         Me.cmbSystDomov = New System.Windows.Forms.ComboBox
         Me.Label28 = New System.Windows.Forms.Label
-        Me.сhbBWsimvP = New System.Windows.Forms.CheckBox
+        Me.chbBWsimvP = New System.Windows.Forms.CheckBox
         Me.chbEkvatorDirek = New System.Windows.Forms.CheckBox
         CType(Me.ShagSetki, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudOrbKursora, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -361,16 +361,16 @@ Partial Class NastrParam
         Me.Label10.Text = "Для 2-й карты транзитные "
         Me.Label10.Visible = False
         '
-        'сmbTranz2Ks
+        'cmbTranz2Ks
         '
-        Me.сmbTranz2Ks.Items.AddRange(New Object() {"SUN", "MON", "MER", "VEN", "MRS", "JUP", "SAT", "URN", "NEP", "PLT", "NDE"})
-        Me.сmbTranz2Ks.Location = New System.Drawing.Point(125, 360)
-        Me.сmbTranz2Ks.MaxDropDownItems = 11
-        Me.сmbTranz2Ks.Name = "сmbTranz2Ks"
-        Me.сmbTranz2Ks.Size = New System.Drawing.Size(51, 21)
-        Me.сmbTranz2Ks.TabIndex = 61
-        Me.сmbTranz2Ks.Text = "JUP"
-        Me.сmbTranz2Ks.Visible = False
+        Me.cmbTranz2Ks.Items.AddRange(New Object() {"SUN", "MON", "MER", "VEN", "MRS", "JUP", "SAT", "URN", "NEP", "PLT", "NDE"})
+        Me.cmbTranz2Ks.Location = New System.Drawing.Point(125, 360)
+        Me.cmbTranz2Ks.MaxDropDownItems = 11
+        Me.cmbTranz2Ks.Name = "cmbTranz2Ks"
+        Me.cmbTranz2Ks.Size = New System.Drawing.Size(51, 21)
+        Me.cmbTranz2Ks.TabIndex = 61
+        Me.cmbTranz2Ks.Text = "JUP"
+        Me.cmbTranz2Ks.Visible = False
         '
         'Label11
         '
@@ -810,13 +810,13 @@ Partial Class NastrParam
         Me.Label28.TabIndex = 106
         Me.Label28.Text = "Система домов"
         '
-        'сhbBWsimvP
+        'chbBWsimvP
         '
-        Me.сhbBWsimvP.Location = New System.Drawing.Point(648, 43)
-        Me.сhbBWsimvP.Name = "сhbBWsimvP"
-        Me.сhbBWsimvP.Size = New System.Drawing.Size(136, 17)
-        Me.сhbBWsimvP.TabIndex = 107
-        Me.сhbBWsimvP.Text = "Ч/б символы планет"
+        Me.chbBWsimvP.Location = New System.Drawing.Point(648, 43)
+        Me.chbBWsimvP.Name = "chbBWsimvP"
+        Me.chbBWsimvP.Size = New System.Drawing.Size(136, 17)
+        Me.chbBWsimvP.TabIndex = 107
+        Me.chbBWsimvP.Text = "Ч/б символы планет"
         '
         'chbEkvatorDirek
         '
@@ -832,7 +832,7 @@ Partial Class NastrParam
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.ClientSize = New System.Drawing.Size(834, 422)
         Me.Controls.Add(Me.chbEkvatorDirek)
-        Me.Controls.Add(Me.сhbBWsimvP)
+        Me.Controls.Add(Me.chbBWsimvP)
         Me.Controls.Add(Me.Label28)
         Me.Controls.Add(Me.cmbSystDomov)
         Me.Controls.Add(Me.glShir2geolat)
@@ -875,7 +875,7 @@ Partial Class NastrParam
         Me.Controls.Add(Me.nudOrbLinij)
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.Label11)
-        Me.Controls.Add(Me.сmbTranz2Ks)
+        Me.Controls.Add(Me.cmbTranz2Ks)
         Me.Controls.Add(Me.Label10)
         Me.Controls.Add(Me.pcbColor2K)
         Me.Controls.Add(Me.btnColor2K)
@@ -936,7 +936,7 @@ Partial Class NastrParam
     Friend WithEvents btnColor2K As System.Windows.Forms.Button
     Friend WithEvents pcbColor2K As System.Windows.Forms.PictureBox
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents сmbTranz2Ks As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbTranz2Ks As System.Windows.Forms.ComboBox
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents Label12 As System.Windows.Forms.Label
@@ -973,7 +973,7 @@ Partial Class NastrParam
     Friend WithEvents Label16 As System.Windows.Forms.Label
     Friend WithEvents Label17 As System.Windows.Forms.Label
     Friend WithEvents Label18 As System.Windows.Forms.Label
-    Public WithEvents сhbBWsimvP As System.Windows.Forms.CheckBox
+    Public WithEvents chbBWsimvP As System.Windows.Forms.CheckBox
     Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents Label20 As System.Windows.Forms.Label
     Friend WithEvents Label21 As System.Windows.Forms.Label

@@ -115,7 +115,7 @@ Public Class NastrParam
             ' Index into the 11 planet codes, so 0..10. The default 5 selects JUP, as in the
             ' designer text.
             Form1.glTranz2Ks = Form1.sGetINI(Form1.sAstroGeoINIFile, "Settings", "glTranz2Ks", 5)
-            сmbTranz2Ks.SelectedIndex = Form1.glTranz2Ks
+            cmbTranz2Ks.SelectedIndex = Form1.glTranz2Ks
             Form1.glPath_Uranus = Form1.sGetINI(Form1.sAstroGeoINIFile, "Settings", "Path_Uranus", "")
             TxtBoxPathUran.Text = Form1.glPath_Uranus
 
@@ -168,9 +168,9 @@ Public Class NastrParam
 
             Form1.glBWsimvPlanet = Form1.sGetINI(Form1.sAstroGeoINIFile, "Settings", "BWsimvPlanet", 0)
             If Form1.glBWsimvPlanet = 1 Then
-                сhbBWsimvP.Checked = True
+                chbBWsimvP.Checked = True
             Else
-                сhbBWsimvP.Checked = False
+                chbBWsimvP.Checked = False
             End If
 
         Else
@@ -212,8 +212,8 @@ Public Class NastrParam
         pcbColor2K.BackColor = System.Windows.Forms.Control.DefaultBackColor
     End Sub
 
-    Private Sub сmbTranz2Ks_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles сmbTranz2Ks.SelectedIndexChanged
-        Form1.glTranz2Ks = сmbTranz2Ks.SelectedIndex
+    Private Sub cmbTranz2Ks_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTranz2Ks.SelectedIndexChanged
+        Form1.glTranz2Ks = cmbTranz2Ks.SelectedIndex
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -237,7 +237,7 @@ Public Class NastrParam
         Form1.glPeriodIzm2K = cmbPeriod.SelectedIndex
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudVelichIzm2K.ValueChanged
+    Private Sub nudVelichIzm2K_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudVelichIzm2K.ValueChanged
         Form1.glVelichIzm2K = nudVelichIzm2K.Value
     End Sub
 
@@ -323,8 +323,8 @@ Public Class NastrParam
         AstroKart.glNumHomeSYS = cmbSystDomov.SelectedIndex
     End Sub
 
-    Private Sub сhbBWsimvP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles сhbBWsimvP.CheckedChanged
-        If сhbBWsimvP.Checked = True Then
+    Private Sub chbBWsimvP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbBWsimvP.CheckedChanged
+        If chbBWsimvP.Checked = True Then
             Form1.glBWsimvPlanet = 1
         Else
             Form1.glBWsimvPlanet = 0

@@ -281,7 +281,7 @@ Public Class PoGorodam
         Dim I3 As Short
         Dim STasds As String
 
-        Dim AsDs() As String, McIc() As String
+        Dim MassH() As String, McIc() As String
 
         Dim ShirDolP1 As PointF
         Dim ShirDolMinP2 As PointF
@@ -293,9 +293,9 @@ Public Class PoGorodam
         Dim shirasP0, shirasP1, minshirasP1P0 As Double, ShirPer As Double
         Dim RazlX As Double, Ppr As System.Drawing.PointF
 
-        ReDim AsDs(1)
-        AsDs(0) = "h10"
-        AsDs(1) = "h04"
+        ReDim MassH(1)
+        MassH(0) = "h10"
+        MassH(1) = "h04"
         ReDim McIc(1)
         McIc(0) = "MC"
         McIc(1) = "IC"
@@ -320,7 +320,7 @@ Public Class PoGorodam
                             ' A token is "@p", the 1-based planet number in two digits, then h10
                             ' for MC, h04 for IC, h01 for As or h07 for Ds. NomerLin = 2 on MC
                             ' gives " @p03h10". Headers in Lines.txt must match these.
-                            StrLinVOrbe = StrLinVOrbe & " @p" & Format(NomerLin + 1, "00") & AsDs(I3)
+                            StrLinVOrbe = StrLinVOrbe & " @p" & Format(NomerLin + 1, "00") & MassH(I3)
                         End If
                     End If
                 Next

@@ -18,32 +18,32 @@ Partial Public Class ShirPeres
         Dim Max_Index, Index, J, I As Int16
         Dim Stroka As String
         Dim PeresAtlN(2, 1) As Single
-        Dim Pereschet As Single
+        Dim ShagDolg As Single
         Dim PachkaStrok() As String
-        Dim ShirPeres() As String
+        Dim StrokiPeres() As String
         Dim KolP_v_Str As Int16
         KolP_v_Str = 5
-        ReDim ShirPeres(KolP_v_Str * 70)
+        ReDim StrokiPeres(KolP_v_Str * 70)
         ReDim PachkaStrok(KolP_v_Str * 70)
 
         ReDim SwEphCalc.glShirPerN(KolP_v_Str * 70)
         SwEphCalc.glKolPeres = -1
 
         Index = 0
-        Pereschet = SwEphCalc.glPntX(1) - SwEphCalc.glPntX(0)
+        ShagDolg = SwEphCalc.glPntX(1) - SwEphCalc.glPntX(0)
         ' A zero or negative span leaves the previous table unchanged.
-        If Pereschet < 0.00000001 Then Exit Sub
+        If ShagDolg < 0.00000001 Then Exit Sub
 
-        Dim Rus_OR_Eng As Int16
+        Dim NomerKarty As Int16
         If Form1.glChk1Kar = True Then
-            Rus_OR_Eng = 1
+            NomerKarty = 1
             Me.Text = "Широтные пересечения 1-й карты"
         ElseIf Form1.glChk2Kar = True Then
-            Rus_OR_Eng = 0
+            NomerKarty = 0
             Me.Text = "Широтные пересечения 2-й карты"
         End If
 
-        IskShPeresLin(Rus_OR_Eng, CDbl(nudShirOt.Value), CDbl(nudShirDo.Value))
+        IskShPeresLin(NomerKarty, CDbl(nudShirOt.Value), CDbl(nudShirDo.Value))
 
         ' Trimming to glKolPeres + 1 entries before sorting keeps the unused zero slots out of the
         ' result; -1 leaves an empty array.
@@ -66,7 +66,7 @@ Partial Public Class ShirPeres
                     Stroka = Stroka & SwEphCalc.glPeresLin(Index, J).ToString
                 End If
             Next
-            ShirPeres(I) = Stroka
+            StrokiPeres(I) = Stroka
         Next
         ' Overwritten in the working directory on every call.
         Fail = New IO.StreamWriter("shir_per.tmp", False)
@@ -78,7 +78,7 @@ Partial Public Class ShirPeres
             PachkaStrok(Index) = ""
             For I = 0 To KolP_v_Str - 1
                 If Index + I * Max_Index <= SwEphCalc.glKolPeres Then
-                    PachkaStrok(Index) = PachkaStrok(Index) & "   " & ShirPeres(Index + I * Max_Index)
+                    PachkaStrok(Index) = PachkaStrok(Index) & "   " & StrokiPeres(Index + I * Max_Index)
                 End If
             Next
             Fail.WriteLine(PachkaStrok(Index))
@@ -113,7 +113,7 @@ Partial Public Class ShirPeres
     Sub LoadGoroda()
 
         Dim I, J As Integer
-        Dim NomerNP As Int32
+        Dim KoliG As Int32
         Dim NazvNasPunkta As String
         Dim Nazvaniya(-1), DolgGrStr, ShirGrStr As String
 
@@ -121,8 +121,8 @@ Partial Public Class ShirPeres
         cmbGoroda.Items.Clear()
         For I = 0 To Form1.glKolNP
             ' Int floors, so -2500000 gives 2.
-            NomerNP = Int(-Form1.NaselG(I) / 1000000)
-            If NomerNP >= Val(Form1.glGT_Naselen) Then
+            KoliG = Int(-Form1.NaselG(I) / 1000000)
+            If KoliG >= Val(Form1.glGT_Naselen) Then
                 NazvNasPunkta = Form1.NazvG(Form1.glRus0_Eng1, I)
                 ShirGrStr = ShirToGrMin(Form1.KoorShDol(0, I) / 100)
                 DolgGrStr = DolgToGrMin(Form1.KoorShDol(1, I) / 100)
