@@ -53,7 +53,7 @@ Public Class AtlSolnZatm
     Private Sub FileOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileOpen.Click
         Dim NoPutiExe As String
         Dim lNachPos As Short
-        Dim STR1, STR2 As String
+        Dim STR2 As String
 
         NoPutiExe = System.Windows.Forms.Application.ExecutablePath
         OpenFileDialog1.Filter = "Images|*.GIF;*.TIF;*.JPG;*.BMP;*.EMF;*.PNG"
@@ -81,7 +81,7 @@ Public Class AtlSolnZatm
         bmap = New Bitmap(PictureBox1.Image)
         PictureBox1.Image = bmap
 
-        Dim r, g, b, x, y, dx, dy, r1, g1, b1 As Integer
+        Dim r, g, b, x, y, dx, dy As Integer
         Dim bitmap1 As Bitmap = New Bitmap(PictureBox1.Image)
         dx = 1
         dy = 1
@@ -115,7 +115,7 @@ Public Class AtlSolnZatm
         bmap = New Bitmap(PictureBox1.Image)
         PictureBox1.Image = bmap
 
-        Dim r, g, b, x, y, dx, dy, r1, g1, b1 As Integer
+        Dim r, g, b, x, y, dx, dy As Integer
         Dim bitmap1 As Bitmap = New Bitmap(PictureBox1.Image)
         dx = 1
         dy = 1
@@ -130,12 +130,8 @@ Public Class AtlSolnZatm
                     ' Example: 100 against 80 gives 110. The result can leave 0..255, hence the
                     ' clamps below.
                     r = CInt(c2.R + 0.5 * (CInt(c2.R) - c1.R))
-                    Dim c3 As Color = .GetPixel(x, y)
-                    Dim c4 As Color = .GetPixel(x - dx, y - dy)
-                    g = CInt(c3.G + 0.7 * (CInt(c3.G) - c4.G))
-                    Dim c5 As Color = .GetPixel(x, y)
-                    Dim c6 As Color = .GetPixel(x - dx, y - dy)
-                    b = CInt(c5.B + 0.5 * (CInt(c5.B) - c6.B))
+                    g = CInt(c2.G + 0.7 * (CInt(c2.G) - c1.G))
+                    b = CInt(c2.B + 0.5 * (CInt(c2.B) - c1.B))
                     r = Math.Min(Math.Max(r, 0), 255)
                     g = Math.Min(Math.Max(g, 0), 255)
                     b = Math.Min(Math.Max(b, 0), 255)
@@ -157,7 +153,7 @@ Public Class AtlSolnZatm
 
         PictureBox1.Image = bmap
 
-        Dim r, g, b, x, y, dx, dy, r1, g1, b1 As Integer
+        Dim r, g, b, x, y, dx, dy As Integer
         Dim bitmap1 As Bitmap = New Bitmap(PictureBox1.Image)
         dx = 1
         dy = 1
@@ -175,9 +171,7 @@ Public Class AtlSolnZatm
                     Dim c9 As Color = .GetPixel(x + 1, y + 1)
                     ' Mean of the 3x3 block. Example: a sum of 900 gives 100.
                     r = CInt((CInt(c1.R) + c2.R + c3.R + c4.R + c5.R + c6.R + c7.R + c8.R + c9.R) / 9)
-                    c1 = .GetPixel(x - 1, y - 1) : c2 = .GetPixel(x - 1, y) : c3 = .GetPixel(x - 1, y + 1) : c4 = .GetPixel(x, y - 1) : c5 = .GetPixel(x, y) : c6 = .GetPixel(x, y + 1) : c7 = .GetPixel(x + 1, y - 1) : c8 = .GetPixel(x + 1, y) : c9 = .GetPixel(x + 1, y + 1)
                     g = CInt((CInt(c1.G) + c2.G + c3.G + c4.G + c5.G + c6.G + c7.G + c8.G + c9.G) / 9)
-                    c1 = .GetPixel(x - 1, y - 1) : c2 = .GetPixel(x - 1, y) : c3 = .GetPixel(x - 1, y + 1) : c4 = .GetPixel(x, y - 1) : c5 = .GetPixel(x, y) : c6 = .GetPixel(x, y + 1) : c7 = .GetPixel(x + 1, y - 1) : c8 = .GetPixel(x + 1, y) : c9 = .GetPixel(x + 1, y + 1)
                     b = CInt((CInt(c1.B) + c2.B + c3.B + c4.B + c5.B + c6.B + c7.B + c8.B + c9.B) / 9)
                     r = Math.Min(Math.Max(r, 0), 255)
                     g = Math.Min(Math.Max(g, 0), 255)
@@ -199,7 +193,7 @@ Public Class AtlSolnZatm
         bmap = New Bitmap(PictureBox1.Image)
         PictureBox1.Image = bmap
 
-        Dim r, g, b, x, y, dx, dy, r1, g1, b1 As Integer
+        Dim r, g, b, x, y, dx, dy As Integer
         Dim bitmap1 As Bitmap = New Bitmap(PictureBox1.Image)
         With bitmap1
             ' Offsets run from -2 to 2, so a 3-pixel margin keeps x + dx and y + dy inside the
@@ -324,15 +318,11 @@ Public Class AtlSolnZatm
     ''' Example: P0 (0,0), P1 (10,0), P (4,3) gives F1 40, F2 100, ab 0.4, foot (4,0), distance 3.
     ''' </summary>
     Function Distance_Point_to_Otrezok(ByVal P As PointF, ByVal P0 As PointF, ByVal P1 As PointF, ByRef PKrR As PointF) As Double
-        Dim ab, F1, F2, F3 As Double
+        Dim ab, F1, F2 As Double
         Dim r As PointF
-        Dim R0 As New Size With {.Height = CInt(P0.X), .Width = CInt(P0.Y)}
-        Dim u, v As PointF
-        u = P1 - R0
-        v = New PointF(P1.X - P0.X, P1.Y - P0.Y)
-        u = v
-        v = New PointF(P.X - P0.X, P.Y - P0.Y)
-        r = v
+        Dim u As PointF
+        u = New PointF(P1.X - P0.X, P1.Y - P0.Y)
+        r = New PointF(P.X - P0.X, P.Y - P0.Y)
         Distance_Point_to_Otrezok = 777.0
         F1 = dot_scal_pr(r, u)
         If F1 <= 0 Then
@@ -343,8 +333,7 @@ Public Class AtlSolnZatm
             Return Distance_Point_to_Otrezok
         End If
         ab = F1 / F2
-        v = New PointF(CSng(P0.X + ab * u.X), CSng(P0.Y + ab * u.Y))
-        r = v
+        r = New PointF(CSng(P0.X + ab * u.X), CSng(P0.Y + ab * u.Y))
         Distance_Point_to_Otrezok = Math.Abs(d_mechdu_t(P, r))
         PKrR = r
     End Function
@@ -474,8 +463,7 @@ Public Class AtlSolnZatm
     End Sub
 
     Private Sub MnuInstruct_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuInstruct.Click
-        Dim HelpFileName As String = "AstrKHelp.chm"
-        Help.ShowHelp(Me, HelpFileName)
+        Help.ShowHelp(Me, "AstrKHelp.chm")
     End Sub
 
 

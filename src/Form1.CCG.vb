@@ -5,10 +5,6 @@ Partial Public Class Form1
 
     'Место1: широта и долгота
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     '=================================  WCG ======================================
     Private Sub MnuCCG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuCCG.Click
         Dim FileCCG As StreamWriter

@@ -15,12 +15,9 @@ Partial Public Class Form1
 
     Private Sub glShir_geolat_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles glShir_geolat.TextChanged
 
-        Dim sStr As String
-
-        sStr = glShir_geolat.Text
         ' A decimal comma is turned into a point. Assigning Text raises TextChanged again, and
         ' that second pass finds no comma.
-        glShir_geolat.Text = sStr.Replace(",", ".")
+        glShir_geolat.Text = glShir_geolat.Text.Replace(",", ".")
 
         glShir_lat = StrGrMinToValDesGrad(glShir_geolat.Text)
         ' Str always writes a point as the decimal sign and puts a leading space before
@@ -31,10 +28,7 @@ Partial Public Class Form1
 
     Private Sub glDolg_geolon_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles glDolg_geolon.TextChanged
 
-        Dim sStr As String
-
-        sStr = glDolg_geolon.Text
-        glDolg_geolon.Text = sStr.Replace(",", ".")
+        glDolg_geolon.Text = glDolg_geolon.Text.Replace(",", ".")
 
         glDolg_lon = StrGrMinToValDesGrad(glDolg_geolon.Text)
         SwEphCalc.geolon.Text = Str(glDolg_lon)
@@ -81,7 +75,7 @@ Partial Public Class Form1
                 chkEclipt.ForeColor = Drawing.Color.Gray
 
             Case Else
-                MsgBox("NOT VALID SwEphCalc.glEcl1_Equ0=" & SwEphCalc.glEcl1_Equ0, 16 + 0)
+                MsgBox("NOT VALID SwEphCalc.glEcl1_Equ0=" & SwEphCalc.glEcl1_Equ0, MsgBoxStyle.Critical)
 
         End Select
 
@@ -262,7 +256,6 @@ Partial Public Class Form1
 
     Private Sub CmBoxDatTUran_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmBoxDatTUran.SelectedIndexChanged
 
-        Dim LatLon As String
         Dim LatLonLM As String
         Dim tmpLatLon(2) As String
         Dim DatTun As String
@@ -288,8 +281,7 @@ Partial Public Class Form1
             If LatLonLM = Nothing Then Exit Sub
 
 
-            LatLon = LatLonLM
-            tmpLatLon = LatLon.Split(Chr(9))
+            tmpLatLon = LatLonLM.Split(Chr(9))
 
             If rdbToDat1.Checked = True Then
                 glShir_geolat.Text = tmpLatLon(0)
@@ -494,8 +486,8 @@ Partial Public Class Form1
 
         glGT_Naselen = GorGTNasel.Value
 
-        PoGorodam.ShirDesGr = CDbl(55.75)
-        PoGorodam.DolgDesGr = CDbl(37.6167)
+        PoGorodam.ShirDesGr = 55.75
+        PoGorodam.DolgDesGr = 37.6167
 
 
         PoGorodam.LoadGoroda()
@@ -510,9 +502,7 @@ Partial Public Class Form1
 
     Private Sub MnuInstruct_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuInstruct.Click
 
-        Dim frmHelpFile As String
-        frmHelpFile = "AstrKHelp.chm"
-        System.Windows.Forms.Help.ShowHelp(Me, frmHelpFile)
+        System.Windows.Forms.Help.ShowHelp(Me, "AstrKHelp.chm")
 
     End Sub
 
@@ -608,7 +598,7 @@ Partial Public Class Form1
 
             Case Else
 
-                MsgBox("NOT VALID SwEphCalc.glEcl1_Equ0=" & SwEphCalc.glEcl1_Equ0, 16 + 0)
+                MsgBox("NOT VALID SwEphCalc.glEcl1_Equ0=" & SwEphCalc.glEcl1_Equ0, MsgBoxStyle.Critical)
 
         End Select
 

@@ -22,14 +22,14 @@ Partial Public Class Form1
 		Dim MinMax As Short
 		Dim KoorMC_IC As Double
 		Dim iNach, iKon As Short
-		Dim NomVyvKart, NomPl, i, j, iVG, KolIter, IterX As Short
+		Dim NomVyvKart, NomPl, i, j, iVG As Short
 		Dim TochkaShDl, PntPntX As PointF
 		Dim V1, V2 As PointF
 		Dim PntX_Asc1, PntX_Asc2 As Double
 		Dim SmMHVG, TekDl, RastT As Double
 		Dim MH_VG As Double
 		Dim TekDlNad, TekDlMC As Double
-		Dim tekStrMCIC, tekStrAscDsc, tekMH_VG, tekStrMHVG As String
+		Dim tekStrAscDsc, tekStrMHVG As String
 		Dim sh As Short
 		Dim MassH() As String = New String() {"h10", "h04"}
 		Dim MassMasIC() As String = New String() {"MC", "IC"}
@@ -327,7 +327,6 @@ Partial Public Class Form1
 		Dim XRisPlus, YRisPlus As Integer
 		Dim StrLinVOrbe, InterpLin As String
 		Dim KolLinVOrbe As Short
-		Dim MasStrShirok, MasStrDolgot As String
 		StrLinVOrbe = ""
 		InterpLin = ""
 		KolLinVOrbe = 0
@@ -386,7 +385,6 @@ Partial Public Class Form1
 		Dim StrP As String
 		Dim i As Integer
 		Dim Zn As Short
-		Dim StrKvadr As String
 		Dim StrSvodn As String
 		
 		' создать файл P.IN
@@ -398,9 +396,8 @@ Partial Public Class Form1
 			' gives sign 05 and 15.5.
 			kol = Fix(tekDegr / 30.0#) + 1
 			tekDegr = tekDegr - 30 * (kol - 1)
-			StrKvadr = Format(SwEphCalc.glPlanetPoloch(1, Zn, 1), "#0.000000 ")
 			' Format follows the current culture; the file gets a decimal point either way.
-			StrSvodn = StrKvadr.Replace(",", ".")
+			StrSvodn = Format(SwEphCalc.glPlanetPoloch(1, Zn, 1), "#0.000000 ").Replace(",", ".")
 			PP2P.WriteLine("P" & Format(Zn + 1, "00") & "=" & Format(kol, "00 ") & SwEphCalc.OutDegGrMinPo2zn(tekDegr) & " " & StrSvodn)
 		Next Zn
 		For i = 1 To 12 'дома

@@ -181,7 +181,7 @@ Partial Public Class Form1
 
         RaschDatTim_1_2()
 
-        SwEphCalc.WindowState = 1 '1 - state Min  '2 - Max
+        SwEphCalc.WindowState = FormWindowState.Minimized
         ' The form's auto-scaling has stretched the picture box since MashtRis sized it.
         NewPictWHLT()
 
@@ -206,7 +206,7 @@ Partial Public Class Form1
         PictureBox1.Image = New Bitmap(Image.FromFile(OpenFileDialog1.FileName))
 
         PictureBox1.Height = PictureBox1.Image.Height
-        PictureBox1.Width = PictureBox1.Image.Width.ToString
+        PictureBox1.Width = PictureBox1.Image.Width
 
         glKoefXY = 360 / PictureBox1.Width
     End Sub
@@ -525,9 +525,9 @@ Partial Public Class Form1
         glClickBtnHoros = True
         Dim datDatVrAstr As DateTime = DateTimePicker1.Value
 
-        ' A minimised window is restored to Normal (0) before the results are shown.
-        If SwEphCalc.WindowState = 1 Then
-            SwEphCalc.WindowState = 0
+        ' A minimised window is restored to Normal before the results are shown.
+        If SwEphCalc.WindowState = FormWindowState.Minimized Then
+            SwEphCalc.WindowState = FormWindowState.Normal
         End If
         SwEphCalc.rdbKart1.Checked = True
         SwEphCalc.SwEphCalcPl_House(datDatVrAstr)
@@ -538,16 +538,12 @@ Partial Public Class Form1
     End Sub
 
     Function d_mechdu_t(ByVal u As PointF, ByVal v As PointF) As Double
-        Dim d As Double
-        d = System.Math.Sqrt((u.X - v.X) ^ 2 + (u.Y - v.Y) ^ 2)
-        Return d
+        Return System.Math.Sqrt((u.X - v.X) ^ 2 + (u.Y - v.Y) ^ 2)
 
     End Function
 
     Function dot_scal_pr(ByVal u As PointF, ByVal v As PointF) As Double
-        Dim d As Double
-        d = u.X * v.X + u.Y * v.Y
-        Return d
+        Return u.X * v.X + u.Y * v.Y
     End Function
 
     ''' <summary>

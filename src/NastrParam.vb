@@ -76,9 +76,8 @@ Public Class NastrParam
             Form1.glIn1AKGL2Per = 2
         End If
         Form1.WriteINI(Form1.sAstroGeoINIFile, "Settings", "glIn1AKGL2Per", Form1.glIn1AKGL2Per)
-        ' 2 and 0 are FormWindowState.Maximized and Normal.
-        Me.WindowState = 2
-        Me.WindowState = 0
+        Me.WindowState = FormWindowState.Maximized
+        Me.WindowState = FormWindowState.Normal
 
         Form1.glTrebPereshet = True
         Me.Close()
@@ -184,8 +183,8 @@ Public Class NastrParam
     End Sub
 
     Private Sub BtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClose.Click
-        Me.WindowState = 2
-        Me.WindowState = 0
+        Me.WindowState = FormWindowState.Maximized
+        Me.WindowState = FormWindowState.Normal
         ' Set even when nothing is saved, because the handlers have already changed the Form1
         ' globals and closing does not undo them.
         Form1.glTrebPereshet = True
@@ -299,21 +298,17 @@ Public Class NastrParam
     End Sub
 
     Private Sub glShir2geolat_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles glShir2geolat.TextChanged
-        Dim tmpStr As String
-        tmpStr = glShir2geolat.Text
         ' Commas become dots, so "46,54" is read as "46.54". Writing Text raises TextChanged once
         ' more; that pass finds no comma, so the text stays the same.
-        glShir2geolat.Text = tmpStr.Replace(",", ".")
+        glShir2geolat.Text = glShir2geolat.Text.Replace(",", ".")
         Form1.glShir2lat = Form1.StrGrMinToValDesGrad(glShir2geolat.Text)
         ' Rebuilt from both globals, so it stays current whichever coordinate changed.
         Form1.glShDolg2Str = AstroKart.ShirToGrMin(Form1.glShir2lat) + " " + AstroKart.DolgToGrMin(Form1.glDolg2lon)
     End Sub
 
     Private Sub glDolg2geolon_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles glDolg2geolon.TextChanged
-        Dim tmpStr As String
-        tmpStr = glDolg2geolon.Text
         ' Same comma handling as for latitude.
-        glDolg2geolon.Text = tmpStr.Replace(",", ".")
+        glDolg2geolon.Text = glDolg2geolon.Text.Replace(",", ".")
         Form1.glDolg2lon = Form1.StrGrMinToValDesGrad(glDolg2geolon.Text)
         Form1.glShDolg2Str = AstroKart.ShirToGrMin(Form1.glShir2lat) + " " + AstroKart.DolgToGrMin(Form1.glDolg2lon)
     End Sub

@@ -254,10 +254,6 @@ Public Class PoGorodam
 
         Dim r, c1, c2 As Double, PKrR1 As PointF
         Dim v As PointF, w As PointF
-        Dim pzr As Drawing.Size
-        pzr.Height = P0.X
-        pzr.Width = P0.Y
-        v = P1 - pzr
         v = New PointF(P1.X - P0.X, P1.Y - P0.Y)
         w = New PointF(P.X - P0.X, P.Y - P0.Y)
         Distance_Point_to_Otrezok = 777 'Надо присвоить большую величину
