@@ -20,13 +20,13 @@ Partial Public Class Form1
 	' /// На входе - широта-долгота; на выходе - подходящие строки StrLinVOrbe, KolLinVOrbe
 	Public Sub PoiskLinijVOrbe(ByVal PerS1_2Kartamy As Short, ByVal Shir As Double, ByVal Dolg As Double, ByVal Orbis As Double, ByVal StrTip1 As Short, ByRef StrLinVOrbe As String, ByRef KolLinVOrbe As Short)
 		Dim MinMax As Short
-		Dim KoorMC_IC As Double
+		Dim MinRast As Double
 		Dim iNach, iKon As Short
 		Dim NomVyvKart, NomPl, i, j, iVG As Short
 		Dim TochkaShDl, PntPntX As PointF
 		Dim V1, V2 As PointF
 		Dim PntX_Asc1, PntX_Asc2 As Double
-		Dim SmMHVG, TekDl, RastT As Double
+		Dim RastOtr, TekDl, RastT As Double
 		Dim MH_VG As Double
 		Dim TekDlNad, TekDlMC As Double
 		Dim tekStrAscDsc, tekStrMHVG As String
@@ -90,7 +90,7 @@ Partial Public Class Form1
 					
 					' Running minimum of the distance to the rising/setting curve; 777 only seeds
 					' it, and the first smaller segment distance replaces it.
-					KoorMC_IC = 777
+					MinRast = 777
 					' Curve samples sit RastT degrees apart. iVG and MinMax are 1-based segment
 					' numbers covering Dolg ± Orbis, and MinMax gets an extra 1 so the segment
 					' holding the right edge is tested too. Across ±180 MinMax counts on by one
@@ -113,15 +113,15 @@ Partial Public Class Form1
 						TekDlNad = Dolg + ZnOt_180Do180(TekDl - Dolg) + RastT
 						V1 = New PointF(TekDlNad - RastT, PntX_Asc1)
 						V2 = New PointF(TekDlNad, PntX_Asc2)
-						SmMHVG = Distance_Point_to_Otrezok(TochkaShDl, V1, V2, PntPntX)
-						If SmMHVG < KoorMC_IC Then
-							KoorMC_IC = SmMHVG
+						RastOtr = Distance_Point_to_Otrezok(TochkaShDl, V1, V2, PntPntX)
+						If RastOtr < MinRast Then
+							MinRast = RastOtr
 							TekDlMC = TekDl
 						End If
 					Next i
 					' One hit per planet and chart, however many segments lie in orb; TekDlMC is
 					' the left end of the nearest segment and decides As or Ds.
-					If KoorMC_IC <= Orbis Then
+					If MinRast <= Orbis Then
 						KolLinVOrbe = KolLinVOrbe + 1
 						MH_VG = System.Math.Min(SwEphCalc.glMC_IC(0, NomPl, NomVyvKart), SwEphCalc.glMC_IC(1, NomPl, NomVyvKart))
 						Dim Max_MH_VG As Double = System.Math.Max(SwEphCalc.glMC_IC(0, NomPl, NomVyvKart), SwEphCalc.glMC_IC(1, NomPl, NomVyvKart))

@@ -282,11 +282,11 @@ Public Class PoGorodam
         Dim ShirDolP1 As PointF
         Dim ShirDolMinP2 As PointF
         Dim ShirDolP As PointF
-        Dim Npx0 As Double, Kpx0 As Double, shirasmin As Double, shirascmax As Double
+        Dim Npx0 As Double, Kpx0 As Double, MinRast As Double, shirascmax As Double
         Dim Start, j As Short
 
         'РАССТОЯНИЕ ОТ ТОЧКИ ДО ОТРЕЗКА
-        Dim shirasP0, shirasP1, minshirasP1P0 As Double, ShirPer As Double
+        Dim shirasP0, shirasP1, minshirasP1P0 As Double, RastOtr As Double
         Dim RazlX As Double, Ppr As System.Drawing.PointF
 
         ReDim MassH(1)
@@ -321,7 +321,7 @@ Public Class PoGorodam
                     End If
                 Next
                 'РАССТОЯНИЕ ОТ ТОЧКИ ДО ОТРЕЗКА
-                shirasmin = 777 'присвоение большой величины
+                MinRast = 777 'присвоение большой величины
                 Npx0 = Fix((ZnOt_180Do180(Dolg - Orbis) + 180) / RazlX) + 1
                 Kpx0 = Fix((ZnOt_180Do180(Dolg + Orbis) + 180) / RazlX) + 1 + 1
                 ' Across ±180 the end counts on by one turn; j is the segment within the turn.
@@ -341,16 +341,16 @@ Public Class PoGorodam
                     shirascmax = Dolg + ZnOt_180Do180(shirasP0 - Dolg) + RazlX
                     ShirDolP1 = New PointF(shirascmax - RazlX, shirasP1)
                     ShirDolMinP2 = New PointF(shirascmax, minshirasP1P0)
-                    ShirPer = Distance_Point_to_Otrezok(ShirDolP, ShirDolP1, ShirDolMinP2, Ppr)
-                    If ShirPer < shirasmin Then
-                        shirasmin = ShirPer
+                    RastOtr = Distance_Point_to_Otrezok(ShirDolP, ShirDolP1, ShirDolMinP2, Ppr)
+                    If RastOtr < MinRast Then
+                        MinRast = RastOtr
                         ' Npx0 is reused to hold the X of the nearest segment start for
                         ' GetStrAscDsc. The For bounds were read once at entry, so this does not
                         ' change the loop.
                         Npx0 = shirasP0
                     End If
                 Next
-                If shirasmin <= Orbis Then
+                If MinRast <= Orbis Then
                     KolLinVOrbe += 1
                     ' The MC and IC longitudes go to GetStrAscDsc in ascending order. Any result
                     ' other than "As" is coded as Ds.
