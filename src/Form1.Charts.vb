@@ -450,24 +450,24 @@ Partial Public Class Form1
 
         PO = 0 'Ищем от ЦЕНТРА ЛИНИИ 
         Dim kol As Int16 = 0
-        Dim RMonth, LinButRisStr As String
-        RMonth = ""
-        LinButRisStr = ""
+        Dim StrLinVOrbe, StrInterpLin As String
+        StrLinVOrbe = ""
+        StrInterpLin = ""
 
         ' kol = 0 ends the search silently. The "not found" message appears only when lines were
         ' counted but no text came back.
-        PoiskLinijVOrbe(PO, PoGorodam.ShirDesGr, PoGorodam.DolgDesGr, Me.PoGorodam.nudOrbLinij.Value, 0, RMonth, kol)
+        PoiskLinijVOrbe(PO, PoGorodam.ShirDesGr, PoGorodam.DolgDesGr, Me.PoGorodam.nudOrbLinij.Value, 0, StrLinVOrbe, kol)
 
         If kol > 0 Then
-            GetInterpLines(RMonth, LinButRisStr)
+            GetInterpLines(StrLinVOrbe, StrInterpLin)
 
-            If Trim(LinButRisStr) <> "" Then
+            If Trim(StrInterpLin) <> "" Then
 
                 ' The file is opened for appending in the working directory, so the RichTextBox
                 ' shows every earlier result as well.
                 Dim sw As New StreamWriter("shir_per.tmp", True, System.Text.Encoding.Default)
 
-                sw.WriteLine(LinButRisStr)
+                sw.WriteLine(StrInterpLin)
                 sw.Close()
 
                 PoGorodam.RichTextBox1.LoadFile("shir_per.tmp", RichTextBoxStreamType.PlainText)
