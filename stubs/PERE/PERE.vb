@@ -27,20 +27,18 @@ Module PERE
             Console.Error.WriteLine("P.IN: 12 house cusps expected")
             Return 1
         End If
-        Dim Output As TextWriter = Console.Out
-        Output.WriteLine("Планеты в домах выбранного места:")
+        Console.WriteLine("Планеты в домах выбранного места:")
         For p As Integer = 0 To Planets.Count - 1
             For h As Integer = 0 To 11
                 ' A house runs from its cusp to the next one, across 0° where it wraps.
                 Dim Width As Double = (Cusps((h + 1) Mod 12) - Cusps(h) + 360) Mod 360
                 Dim Offset As Double = (Planets(p) - Cusps(h) + 360) Mod 360
                 If Offset < Width Then
-                    Output.WriteLine(PlanetNames(p Mod PlanetNames.Length) & " в " & (h + 1) & "-м доме")
+                    Console.WriteLine(PlanetNames(p Mod PlanetNames.Length) & " в " & (h + 1) & "-м доме")
                     Exit For
                 End If
             Next
         Next
-        Output.Close()
         Return 0
     End Function
 End Module
